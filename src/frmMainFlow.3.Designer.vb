@@ -1,0 +1,56 @@
+Partial Class frmMainFlow
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstBackup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstSair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlMain As Panel
+    Friend WithEvents pnlES As Panel
+    Friend WithEvents pnlBtn As Panel
+    Friend WithEvents btnZerarLinha As Button
+    Friend WithEvents btnAtualizarLC As Button
+    Friend WithEvents pnlHistoricoLivro As Panel
+    Friend WithEvents txtHistoricoLivro As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents tabES As TabControl
+    Friend WithEvents tabEntrada As TabPage
+    Friend WithEvents lblTotalEntrada As Label
+    Friend WithEvents dGridEntrada As DataGridView
+    Friend WithEvents lblDiaE As Label
+    Friend WithEvents Label47 As Label
+    Friend WithEvents pnlEditarE As Panel
+    Friend WithEvents txtHistoricoEC As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txtValorE As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents btnSalvarE As Button
+    Friend WithEvents cmbHistoricoE As ComboBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents btnNovaE As Button
+    Friend WithEvents btnExcluirE As Button
+    Friend WithEvents tabSaida As TabPage
+    Friend WithEvents Label9 As Label
+    Friend WithEvents lblTotalSaida As Label
+    Friend WithEvents dGridSaida As DataGridView
+    Friend WithEvents lblDiaS As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents pnlEditarS As Panel
+    Friend WithEvents txtHistoricoSC As TextBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents btnSalvarS As Button
+    Friend WithEvents btnNovaS As Button
+    Friend WithEvents txtValorS As TextBox
+    Friend WithEvents btnExcluirS As Button
+    Friend WithEvents Label27 As Label
+    Friend WithEvents cmbHistoricoS As ComboBox
+    Friend WithEvents txtDinheiro As TextBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents pnlSep As Panel
+    Friend WithEvents pnlEsquerda As Panel
+    Friend WithEvents txtConfig As TextBox
+    Friend WithEvents pnlMes As Panel
+    Friend WithEvents picMesSeguinte As PictureBox
+    Friend WithEvents picMesAnterior As PictureBox
+    Friend WithEvents lblAno As Label
+End Class

@@ -1,0 +1,15 @@
+Public Class frmShare2
+
+    Private Sub btnOk_Click(sender As System.Object, e As System.EventArgs) Handles btnOk.Click
+        Me.Close()
+    End Sub
+
+    Private Sub LinkLabel1_Click(sender As System.Object, e As System.EventArgs) Handles LinkLabel1.Click
+        System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+    End Sub
+
+    Private Sub frmShare2_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        ' Overrides the designer text, so the version shown always comes from strVersao.
+        lblVersao.Text = strVersao
+    End Sub
+End Class
