@@ -48,13 +48,13 @@ Module ModuloLivro
     Public strSaldoVersao As String
     Public strSaldoAnteriorVersao As String
     Public sConnString As String
-    Public myConexao As New OleDbConnection
+    Public myConexao As OleDbConnection
     Public objAdaptador As New OleDbDataAdapter
 
     'Desc: Variaveis de Conexao. String e Conexao
     Public strConexaoA As String
     Public strConexaoF As String
-    Public myConexaoA As New OleDbConnection
+    Public myConexaoA As OleDbConnection
     Public myConexaoF As New FbConnection
     Public objAdaptadorA As New OleDbDataAdapter
     Public objAdaptadorF As New FbDataAdapter
@@ -1020,7 +1020,7 @@ Module ModuloLivro
 
     Function VerificarSenhaExiste() As String
         Dim dirPath As String = Application.StartupPath
-        Dim author As String = dirPath + "\autor.dll"
+        Dim author As String = dirPath + "/autor.dll"
         Dim file As New FileInfo(author)
 
         If Not file.Exists Then
@@ -1506,7 +1506,7 @@ Module ModuloLivro
         Dim senhaLida As String = String.Empty
         Dim dirPath As String = String.Empty
         dirPath = Application.StartupPath
-        Dim author As String = dirPath + "\autor.dll"
+        Dim author As String = dirPath + "/autor.dll"
         Dim file As New FileInfo(author)
         Dim pass As String = String.Empty
         Dim fStreamRead As StreamReader
@@ -1578,7 +1578,7 @@ Module ModuloLivro
 
     Function ValidaSenha2(ByRef hexSenha As String) As Boolean
         Dim dirPath As String = Application.StartupPath
-        Dim author As String = dirPath + "\autor.dll"
+        Dim author As String = dirPath + "/autor.dll"
         Dim file As New FileInfo(author)
         Dim pass As String = String.Empty
 
@@ -1636,7 +1636,7 @@ Module ModuloLivro
         Next i
 
         dirPath = Application.StartupPath
-        author = dirPath + "\autor.dll"
+        author = dirPath + "/autor.dll"
         file = New FileInfo(author)
         Dim fsWrite As New FileStream(author, FileMode.Create, FileAccess.Write)
         Dim strwrite As New StreamWriter(fsWrite)
@@ -1685,7 +1685,7 @@ Module ModuloLivro
         Dim file As FileInfo
 
         'Desc: Se o arquivo nao existe, atualzar os valores e sair...
-        Dim name As String = Application.StartupPath + "\nrfthor.dll"
+        Dim name As String = Application.StartupPath + "/nrfthor.dll"
         file = New FileInfo(name)
         If Not file.Exists Then
             strNumeroInstalacaoRFthor = "141154"
@@ -1720,6 +1720,8 @@ Module ModuloLivro
                 strNumeroInstalacaoRFthor = "141154"
                 strCliquesPermitidos = "1"
                 Return False
+            Finally
+                streader.Close()
             End Try
         End If
     End Function
@@ -2373,7 +2375,7 @@ Module ModuloLivro
 
         Dim strSerialKey3 As String
         strSerialKey3 = String.Empty
-        strSerialFile = System.Windows.Forms.Application.StartupPath + "\serialKey.txt"
+        strSerialFile = System.Windows.Forms.Application.StartupPath + "/serialKey.txt"
         Dim fileSerialKey As New FileInfo(strSerialFile)
         If Not fileSerialKey.Exists Then ' file not exist
         Else  ' file exist
@@ -2402,7 +2404,7 @@ Module ModuloLivro
         Dim strSerialFile As String
         Dim fileSerialKey As FileInfo
 
-        strSerialFile = System.Windows.Forms.Application.StartupPath + "\serialKey.txt"
+        strSerialFile = System.Windows.Forms.Application.StartupPath + "/serialKey.txt"
         fileSerialKey = New FileInfo(strSerialFile)
         Dim fsSerialKey As New FileStream(strSerialFile, FileMode.Create, FileAccess.Write)
         Dim strwriteser As New StreamWriter(fsSerialKey)
@@ -2522,11 +2524,55 @@ Module ModuloLivro
         arrConfig.SetValue("Tamanho da Fonte = " + prnFonte.ToString, 7)
         arrConfig.SetValue("Largura do Papel = " + prnLarguraPapel.ToString, 8)
 
-        Dim configPath As String = Application.StartupPath + "\" + strConfigFile
+        Dim configPath As String = Application.StartupPath + "/" + strConfigFile
         Try
             System.IO.File.WriteAllLines(configPath, arrConfig)
         Catch exs As Exception
         End Try
+    End Sub
+
+    Sub WriteConfigFile_Padrao()
+        'Desc: valores padroes do arquivo config
+        strEnderecoServer = "Endereco do Servidor/Banco de dados"
+        strMinMax = "Normal"
+        wSize = 1020
+        hSize = 730
+        xOrigem = 0
+        yOrigem = 0
+        prnPrinter = "Fiscal"
+        prnFonte = 6
+        prnLarguraPapel = 80
+        Write_configTXT()
+    End Sub
+
+    Sub Ler_ConfigFile_UpdateVariaveis()
+        Dim configPath As String = Application.StartupPath + "/" + strConfigFile
+        Dim linhas() As String
+        Try
+            linhas = System.IO.File.ReadAllLines(configPath)
+        Catch exs As Exception
+            Return
+        End Try
+
+        For Each linha As String In linhas
+            Dim posIgual As Integer = linha.IndexOf("=")
+            If posIgual < 0 Then Continue For
+            Dim chave As String = linha.Substring(0, posIgual).Trim
+            Dim valor As String = linha.Substring(posIgual + 1).Trim
+            Dim numero As Integer
+            Dim ehNumero As Boolean = Integer.TryParse(valor, numero)
+            Select Case chave
+                Case "ServerAddress" : strEnderecoServer = valor
+                Case "MinMax" : strMinMax = valor
+                Case "wSize" : If ehNumero Then wSize = numero
+                Case "hSize" : If ehNumero Then hSize = numero
+                Case "xOrigem" : If ehNumero Then xOrigem = numero
+                Case "yOrigem" : If ehNumero Then yOrigem = numero
+                Case "prnPrinter" : prnPrinter = valor
+                Case "Tamanho da Fonte" : If ehNumero Then prnFonte = numero
+                Case "Largura do Papel" : If ehNumero Then prnLarguraPapel = numero
+            End Select
+        Next
     End Sub
 
     Public Function ValidarSerial_SemLimite() As Boolean
@@ -2678,7 +2724,7 @@ Module ModuloLivro
 
         Dim strSerialKey3 As String
         strSerialKey3 = String.Empty
-        strSerialFile = System.Windows.Forms.Application.StartupPath + "\serialKey.txt"
+        strSerialFile = System.Windows.Forms.Application.StartupPath + "/serialKey.txt"
         Dim fileSerialKey As New FileInfo(strSerialFile)
         If Not fileSerialKey.Exists Then ' file not exist
             Return String.Empty
@@ -2705,7 +2751,7 @@ Module ModuloLivro
         Dim public_dirPath As String
         public_dirPath = Application.StartupPath
         Dim public_author As String
-        public_author = public_dirPath + "\autor.dll"
+        public_author = public_dirPath + "/autor.dll"
         Dim public_file As New FileInfo(public_author)
 
         If Not public_file.Exists Then

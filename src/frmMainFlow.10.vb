@@ -244,7 +244,7 @@ Partial Public Class frmMainFlow
         strDirBase = Application.StartupPath
         ' The database file is expected beside the executable. It is checked before any connection
         ' is attempted.
-        strDirBase = strDirBase + "\FLIVRO.FDB"
+        strDirBase = strDirBase + "/FLIVRO.FDB"
         fiCaminho = New FileInfo(strDirBase)
         If fiCaminho.Exists = False Then
             MsgBox("Banco de dados inexistente ou corrompido." + vbCrLf + _
@@ -780,5 +780,83 @@ Partial Public Class frmMainFlow
 
     End Sub
 
+
+    Private Sub mnuIncluirAno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIncluirAno.Click
+        salvarES = SalvarESeditada()
+        If salvarES Then Exit Sub
+
+        If Not ValidaIncluirAno() Then Exit Sub
+        If frmIncluirAno.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        ' The new year follows the newest book, the last entry of arrLivroVersao. The table names
+        ' change only now, so a refusal or Cancel leaves the open book as it was.
+        Dim strAnoUltimo As String = arrLivroVersao(arrLivroVersao.Count - 1).ToString.Substring(5, 4)
+        strLivroVersao = "Saldo" & strAnoUltimo
+        strSaldoVersao = "Saldo" & strAnoUltimo
+        strEntradaSaidaVersao = "EntradaSaida" & strAnoUltimo
+        strSaldoAnteriorVersao = "SaldoAnterior" & strAnoUltimo
+
+        Dim intAnoNovo As Integer = CInt(strAnoUltimo) + 1
+        ' dteDiaAnterior and decSaldoAnterior become the newest book's last balance, which
+        ' IncluirAnoFiscal writes into the new SaldoAnterior table.
+        GetSaldoAnterior_para_mnuIncluirAno("01/01/" & intAnoNovo)
+
+        Cursor = Cursors.WaitCursor
+        ' IncluirAnoFiscal names the tables after anoAincluir and fills the days of its argument.
+        anoAincluir = intAnoNovo
+        If Not IncluirAnoFiscal(intAnoNovo) Then
+            Cursor = Cursors.Default
+            Exit Sub
+        End If
+
+        arrLivroVersao = GetTablesLivro()
+        UpdateMultiLivro()
+        If arrLivroVersao.Count > 1 Then mnuAbrirLivro.Enabled = True
+
+        mesSelecionado = 1
+        anoSelecionado = intAnoNovo
+        MostrarMesGridLivro(mesSelecionado, anoSelecionado)
+        Cursor = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' cmbAno is a pick list: Delete (KeyDown) and typed characters (KeyPress) put no text in.
+    ''' </summary>
+    Private Sub cmbAno_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbAno.KeyDown
+        If e.KeyCode = Keys.Delete Then e.Handled = True
+    End Sub
+
+    Private Sub cmbAno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbAno.KeyPress
+        e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' A year chosen opens that book in January, as mnuAbrirMultiLivro does. Nothing happens while
+    ''' the form loads or while the choice is put back from code.
+    ''' </summary>
+    Private Sub cmbAno_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAno.SelectedIndexChanged
+        If formLoading Then Exit Sub
+
+        Dim strAno As String = Convert.ToString(cmbAno.SelectedItem)
+        If Not strAno Like "####" Then Exit Sub
+
+        ' With pending edits kept (NÃO Sair), the previous year is chosen again.
+        salvarES = SalvarESeditada()
+        If salvarES Then
+            btnAtualizarLC.Enabled = True
+            formLoading = True
+            cmbAno.SelectedIndex = cmbAno.Items.IndexOf(CStr(anoSelecionado))
+            formLoading = False
+            Exit Sub
+        End If
+
+        strLivroVersao = "Saldo" & strAno
+        strEntradaSaidaVersao = "EntradaSaida" & strAno
+        strSaldoVersao = "Saldo" & strAno
+        strSaldoAnteriorVersao = "SaldoAnterior" & strAno
+        mesSelecionado = 1
+        anoSelecionado = CInt(strAno)
+        MostrarMesGridLivro(mesSelecionado, anoSelecionado)
+    End Sub
 
 End Class

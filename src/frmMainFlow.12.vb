@@ -322,96 +322,6 @@ Partial Public Class frmMainFlow
     End Sub
 
     ''' <summary>
-    ''' Recalculates in memory from the edited day forward to the row dated diaLastSaldo, then
-    ''' records the final balance as current.
-    ''' </summary>
-    Private Sub UpdateSetLivro_SaldoCurrentToLastSaldo(ByVal decEntrada As Decimal, ByVal decSaida As Decimal, ByVal diaLastSaldo As Date)
-        Dim rowIndex, rowIndexFirst, rowindexLast As Integer
-        Dim valorEntrada, valorSaida, decSaldo As Decimal
-        Dim dataRow As Date
-
-        rowindexLast = dSetLivro.Tables(0).Rows.Count
-        For rowIndex = 0 To rowindexLast - 1
-            dataRow = CType(dSetLivro.Tables(0).Rows(rowIndex)(1), Date)
-            If dataRow = diaSelGridLivro Then
-                ' If diaSelGridLivro has no row, rowIndexFirst stays 0 and decSaldoAnterior keeps
-                ' whatever an earlier call left in this form-level field.
-                rowIndexFirst = rowIndex
-                ' The first row has no previous row, so its opening balance comes from the
-                ' previous year's saldo.
-                If rowIndex = 0 Then
-                    Dim ano As Integer = diaSelGridLivro.Year
-                    ano = ano - 1
-                    Dim boolOK As Boolean = GetSaldoDaTabelaSaldo(ano)
-                    If boolOK = True Then
-                        If dSetSaldoAnterior.Tables(0).Rows(0)(2) Is System.DBNull.Value Then
-                            decSaldoAnterior = 0
-                        ElseIf dSetSaldoAnterior.Tables(0).Rows(0)(2) Is Nothing Then
-                            decSaldoAnterior = 0
-                        Else
-                            decSaldoAnterior = CType(dSetSaldoAnterior.Tables(0).Rows(0)(2), Decimal)
-                        End If
-                    Else
-                        decSaldoAnterior = 0
-                    End If
-                Else
-                    If dSetLivro.Tables(0).Rows(rowIndex - 1)(5) Is System.DBNull.Value Then
-                        decSaldoAnterior = 0
-                    ElseIf dSetLivro.Tables(0).Rows(rowIndex - 1)(5) Is Nothing Then
-                        decSaldoAnterior = 0
-                    Else
-                        decSaldoAnterior = CType(dSetLivro.Tables(0).Rows(rowIndex - 1)(5), Decimal)
-                    End If
-                End If
-                Exit For
-            End If
-        Next
-
-        ' The previous balance is read before the edit is applied, because the recalculation below
-        ' starts at the edited row itself.
-        Update_dSetLivro(decEntrada, decSaida)
-
-        valorEntrada = 0
-        valorSaida = 0
-        ' For example, opening 100 and an edited day with entrada 50 give 150. Following days with
-        ' no movement keep 150, and a balance of exactly 0 is stored as DBNull.
-        For rowIndex = rowIndexFirst To rowindexLast - 1
-            dataRow = CType(dSetLivro.Tables(0).Rows(rowIndex)(1), Date)
-            If dSetLivro.Tables(0).Rows(rowIndex)(3) Is System.DBNull.Value Then
-                valorEntrada = 0
-            ElseIf dSetLivro.Tables(0).Rows(rowIndex)(3) Is Nothing Then
-                valorEntrada = 0
-            Else
-                valorEntrada = CType(dSetLivro.Tables(0).Rows(rowIndex)(3), Decimal)
-            End If
-            If dSetLivro.Tables(0).Rows(rowIndex)(4) Is System.DBNull.Value Then
-                valorSaida = 0
-            ElseIf dSetLivro.Tables(0).Rows(rowIndex)(4) Is Nothing Then
-                valorSaida = 0
-            Else
-                valorSaida = CType(dSetLivro.Tables(0).Rows(rowIndex)(4), Decimal)
-            End If
-            If valorEntrada = 0 And valorSaida = 0 Then
-                dSetLivro.Tables(0).Rows(rowIndex)(2) = ""
-            End If
-            decSaldo = decSaldoAnterior + valorEntrada - valorSaida
-            If decSaldo = 0 Then
-                dSetLivro.Tables(0).Rows(rowIndex)(5) = System.DBNull.Value
-            Else
-                dSetLivro.Tables(0).Rows(rowIndex)(5) = decSaldo
-            End If
-
-            decSaldoAnterior = decSaldo
-            ' The row dated diaLastSaldo is included. If no row matches, the loop runs to the end
-            ' of the table.
-            If dataRow = diaLastSaldo Then
-                Exit For
-            End If
-        Next
-        UpdateSaldoAtual(diaSelGridLivro, decSaldo)
-    End Sub
-
-    ''' <summary>
     ''' Handles an edit on a day after the last balance by filling the gap from diaLastSaldo up to
     ''' diaSelGridLivro.
     ''' </summary>
@@ -557,5 +467,27 @@ Partial Public Class frmMainFlow
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Chamado por frmHistorico2 depois de incluir, renomear ou excluir um histórico: relê
+    ''' dSetHistoricoE/S e refaz cmbHistoricoE/S como DetalhesRowSelecionadaGridLivro.
+    ''' </summary>
+    Friend Sub PreencherCmbHistorico()
+        Dim strChecar As String
+
+        Preencher_dSetHistoricoE()
+        cmbHistoricoE.Items.Clear()
+        For i As Integer = 0 To dSetHistoricoE.Tables(0).Rows.Count - 1
+            strChecar = Trim(Convert.ToString(dSetHistoricoE.Tables(0).Rows(i).Item(2)))
+            cmbHistoricoE.Items.Add(strChecar)
+        Next i
+
+        Preencher_dSetHistoricoS()
+        cmbHistoricoS.Items.Clear()
+        For i As Integer = 0 To dSetHistoricoS.Tables(0).Rows.Count - 1
+            strChecar = Trim(Convert.ToString(dSetHistoricoS.Tables(0).Rows(i).Item(2)))
+            cmbHistoricoS.Items.Add(strChecar)
+        Next i
+    End Sub
 
 End Class

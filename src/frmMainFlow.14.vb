@@ -107,6 +107,20 @@ Partial Public Class frmMainFlow
         End Try
     End Function
 
+    Private Sub AddClique_NRFthorDll()
+        'Desc: soma um ao contador de acrescimos do periodo de teste, em nrfthor.dll
+        Dim nrfthorFileName As String = Application.StartupPath & "/nrfthor.dll"
+        Dim cliques As Integer = 0
+        Integer.TryParse(strCliquesPermitidos, cliques)
+        cliques = cliques + 1
+        strCliquesPermitidos = Convert.ToString(cliques)
+        Try
+            System.IO.File.WriteAllLines(nrfthorFileName, New String() {CriptografarNumero(strNumeroInstalacaoRFthor), CriptografarNumero(strCliquesPermitidos)}, System.Text.Encoding.Default)
+        Catch ex As Exception
+            strCliquesPermitidos = Convert.ToString(cliquesPermitidos + 1)
+        End Try
+    End Sub
+
     Private Sub AddClique_RFthorDll_OLD()
 
         Dim pathBase As String
@@ -402,7 +416,7 @@ Partial Public Class frmMainFlow
 
         pathStart = Application.StartupPath
         ' LoadFile throws if the file is missing from the application folder.
-        frmTermoLeg.rchTermo.LoadFile(pathStart & "\legislacao.rtf")
+        frmTermoLeg.rchTermo.LoadFile(pathStart & "/legislacao.rtf")
         ' The legislation text is read-only, while the opening and closing documents below stay
         ' editable.
         frmTermoLeg.rchTermo.ReadOnly = True
@@ -424,7 +438,7 @@ Partial Public Class frmMainFlow
         frmTermoLeg.Tag = "frmTermoA"
 
         pathStart = Application.StartupPath
-        frmTermoLeg.rchTermo.LoadFile(pathStart & "\abertura.rtf")
+        frmTermoLeg.rchTermo.LoadFile(pathStart & "/abertura.rtf")
         frmTermoLeg.rchTermo.ReadOnly = False
         frmTermoLeg.ShowDialog()
     End Sub
@@ -444,7 +458,7 @@ Partial Public Class frmMainFlow
         frmTermoLeg.Tag = "frmTermoE"
 
         pathStart = Application.StartupPath
-        frmTermoLeg.rchTermo.LoadFile(pathStart & "\encerramento.rtf")
+        frmTermoLeg.rchTermo.LoadFile(pathStart & "/encerramento.rtf")
         frmTermoLeg.rchTermo.ReadOnly = False
         frmTermoLeg.ShowDialog()
     End Sub
@@ -616,7 +630,7 @@ Partial Public Class frmMainFlow
         Dim oldIndex As String
 
         pathBackups = Application.StartupPath
-        pathBackups = pathBackups & "\Backup"
+        pathBackups = pathBackups & "/Backup"
 
         diaStr = Format(Now.Date, "dd")
         mesStr = Format(Now.Date, "MM")

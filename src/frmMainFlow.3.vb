@@ -11,7 +11,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMainFlow
 	Inherits System.Windows.Forms.Form
 
-	Private Declare Function ShowWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal CmdShow As Integer) As Boolean
 
 	Private Sub frmM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		passPhrase = "srmn..." & strVersao
@@ -50,7 +49,7 @@ Partial Public Class frmMainFlow
 				strConfigFile = "rfConfig_server.txt"
 			End If
 
-			Dim strFile As String = Application.StartupPath & "\" & strConfigFile
+			Dim strFile As String = Application.StartupPath & "/" & strConfigFile
 			Dim myFileConfig As New FileInfo(strFile)
 
 			' A missing config file is first written with default values, so the read below always
@@ -206,6 +205,89 @@ Partial Public Class frmMainFlow
 				tabES.SelectedTab = tabEntrada
 			End If
 		End If
+	End Sub
+
+	Private Sub UpdateMultiLivro()
+		'Desc: um item LivroCaixaAAAA para cada livro, selecionando o mais recente
+		Dim strAno As String = String.Empty
+		mnuAbrirMultiLivro.Items.Clear()
+		For Each strTabela As String In arrLivroVersao
+			strAno = strTabela.Substring(5, 4)
+			mnuAbrirMultiLivro.Items.Add("LivroCaixa" & strAno)
+		Next
+		If formLoading Then RemoveHandler mnuAbrirMultiLivro.SelectedIndexChanged, AddressOf mnuAbrirMultiLivro_SelectedIndexChanged
+		mnuAbrirMultiLivro.SelectedIndex = mnuAbrirMultiLivro.Items.Count - 1
+		If formLoading Then AddHandler mnuAbrirMultiLivro.SelectedIndexChanged, AddressOf mnuAbrirMultiLivro_SelectedIndexChanged
+		indexAnoMultiLivro = mnuAbrirMultiLivro.SelectedIndex
+		strLivroVersao = "Saldo" & strAno
+		strSaldoVersao = "Saldo" & strAno
+		strEntradaSaidaVersao = "EntradaSaida" & strAno
+		strSaldoAnteriorVersao = "SaldoAnterior" & strAno
+	End Sub
+
+	Private Function GetDiaLastDay(ByVal ano As Integer, ByVal idSaldo As Integer) As Date
+		'Desc: dia do IdSaldo com movimento; #3/20/2000# quando nao ha movimento
+		Dim dteSemMovimento As Date = #3/20/2000#
+		If idSaldo < 0 Then Return dteSemMovimento
+		Dim strSelect As String = "SELECT DiaSaldoAtual FROM Saldo" & ano & " WHERE IdSaldo = @IdSaldo"
+		Try
+			myConexaoF.Open()
+			Dim dCmnd As New FbCommand(strSelect, myConexaoF)
+			dCmnd.Parameters.Add("@IdSaldo", FbDbType.Integer).Value = idSaldo
+			Dim objDia As Object = dCmnd.ExecuteScalar()
+			If objDia Is Nothing OrElse IsDBNull(objDia) Then Return dteSemMovimento
+			Return Convert.ToDateTime(objDia)
+		Catch ex As Exception
+			Return dteSemMovimento
+		Finally
+			myConexaoF.Close()
+		End Try
+	End Function
+
+	Private Sub PreencherEmpresa()
+		'Desc: dados da empresa (Owner) para recibos e relatorios
+		strEndEmpresa = String.Empty
+		strTelEmpresa = String.Empty
+		strCnpjEmpresa = String.Empty
+		strCidadeEmpresa = String.Empty
+		If Not Preencher_dSetOwner() Then Return
+		If dSetOwner.Tables(0).Rows.Count <= 0 Then Return
+		Dim rowOwner As DataRow = dSetOwner.Tables(0).Rows(0)
+		strEndEmpresa = Convert.ToString(rowOwner.Item("EnderecoOwner"))
+		strTelEmpresa = Convert.ToString(rowOwner.Item("TelefoneOwner"))
+		strCnpjEmpresa = Convert.ToString(rowOwner.Item("CnpjOwner"))
+		strCidadeEmpresa = Convert.ToString(rowOwner.Item("CidadeOwner"))
+	End Sub
+
+	Private Function Conectar_ao_Servidor_BancoDeDados() As Boolean
+		'Desc: versao cliente - banco de dados no servidor da rede
+		strConexaoF = strConexaoServer_NotEmbedded & strEnderecoServer
+		myConexaoF.ConnectionString = strConexaoF
+		Try
+			myConexaoF.Open()
+			Return True
+		Catch ex As Exception
+			MsgBox("Não foi possível conectar ao banco de dados no servidor:" & ControlChars.NewLine & strEnderecoServer & ControlChars.NewLine & _
+					"Use o menu Banco de Dados/Endereço do Servidor para informar o endereço correto." & ControlChars.NewLine & _
+					"O sistema retornou: " & ex.Message, MsgBoxStyle.Critical, "Servidor não localizado...")
+			Return False
+		Finally
+			myConexaoF.Close()
+		End Try
+	End Function
+
+	Private Sub IniciarMainMenu_Client()
+		'Desc: versao cliente - conectar e endereco do servidor; o banco de dados fica no servidor
+		mnuConectar.Visible = True
+		ToolStripSeparator14.Visible = True
+		mnuEndServer.Visible = True
+		ToolStripSeparator15.Visible = True
+		mnuCopiarBD.Visible = False
+		mnuRestaurarBD.Visible = False
+	End Sub
+
+	Private Sub IniciarTstMain_Client()
+		tstBackup.Visible = False
 	End Sub
 
 	''' <summary>
@@ -376,123 +458,6 @@ Partial Public Class frmMainFlow
 	End Sub
 
 	''' <summary>
-	''' Has no Handles clause. It reads position and size through LerLivroConfig and sets them
-	''' without checking the window state.
-	''' </summary>
-	Private Sub frmM_Load_OLD2(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim proc As Diagnostics.Process = Diagnostics.Process.GetCurrentProcess()
-		Dim strProcName As String = proc.ProcessName
-		Dim processes As Diagnostics.Process() = Diagnostics.Process.GetProcessesByName(strProcName)
-		If processes.Length > 1 Then
-			Dim currentId As Integer = proc.Id
-			Dim subId As Integer
-			For i As Integer = 0 To processes.Length - 1 Step +1
-				If currentId = processes(0).Id Then
-					subId = processes(1).Id
-					Exit For
-				Else
-					subId = processes(0).Id
-					Exit For
-				End If
-			Next
-			Dim iptrProduct As IntPtr = Process.GetProcessById(subId).MainWindowHandle
-			ShowWindow(iptrProduct, 9)
-			Close()
-		Else
-			Dim strSenha_MesAnoMaisRecente As String
-
-			LerLivroConfig()
-			Dim myPoint As New Point(xOrigem, yOrigem)
-			Dim mySize As New Size(wSize, hSize)
-			Me.Location = myPoint
-			Me.Size = mySize
-			lblEmpresa.Text = strNomeEmpresa
-
-			formLoading = True
-
-			If strSenha_MesAnoMaisRecente = strSenhaMaster Then
-			Else
-				Dim frmSenha As New frmSenhaCheck
-				frmSenha.ShowDialog()
-				Dim NrSaldoDigitos As Integer = Convert.ToInt32(arrSenha.GetValue(0))
-				Dim valueCheck As Integer = Convert.ToInt32(arrSenha.GetValue(1))
-				Dim nCliquesPermitidosPorDia As Integer = Convert.ToInt32(arrSenha.GetValue(2))
-
-				If valueCheck <> 1 Then
-					Dim checkPoint As Integer = 1
-					IniciarSemBancoDados(checkPoint)
-					formLoading = False
-					Exit Sub
-				End If
-			End If
-
-			Dim blnValidarDll As Boolean = VerificarNRFthorDll()
-			Dim nCliquesPermitidosPorDia_atual As Integer = Integer.Parse(strCliquesPermitidos)
-
-			Dim blnAuthorDll As Boolean = VerificarAuthorDll()
-			serialValido = False
-
-			If serialValido = False Then
-				frmShare2.ShowDialog()
-				mnuEntrarSerial.Enabled = True
-			Else
-				frmEntrarSerial.lblReiniciar.Visible = False
-				frmEntrarSerial.lblValidado.Visible = True
-			End If
-
-			Dim connectionPoint As Boolean = DatabaseFirebird_Embedded()
-			If Not connectionPoint Then
-				Exit Sub
-			End If
-			strLivroVersao = String.Empty
-			strEntradaSaidaVersao = String.Empty
-			strSaldoVersao = String.Empty
-
-			mnuAbrirLivro.Enabled = False
-			mnuLimparLivro.Enabled = True
-
-			arrLivroVersao.Clear()
-			arrLivroVersao = GetTablesLivro()
-
-			If arrLivroVersao.Count <= 0 Then
-				MsgBox(" Não foi localizado nenhum LivroCaixa válido. " & ControlChars.NewLine & _
-						"Use o menu Cópia de Segurança/Restaurar Banco de Dados para recuperar sua base de dados." & _
-						ControlChars.NewLine & "Ou reinstale o programa.", MsgBoxStyle.Critical, "Livro Caixa ausente...")
-				Me.Cursor = Cursors.Default
-				Exit Sub
-			Else
-				Dim nMesComSaldo As Integer
-				If arrLivroVersao.Count = 1 Then
-					strLivroVersao = arrLivroVersao.Item(0).ToString
-					strSaldoVersao = arrLivroVersao.Item(0).ToString
-					strEntradaSaidaVersao = "EntradaSaida" & strLivroVersao.Substring(5, 4)
-					strSaldoAnteriorVersao = "SaldoAnterior" & strLivroVersao.Substring(5, 4)
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
-				ElseIf arrLivroVersao.Count > 1 Then
-					mnuAbrirLivro.Enabled = True
-					UpdateMultiLivro()
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
-				End If
-
-				Dim nAno As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
-				Dim dDay As Date = GetDiaLastDay(nAno, nMesComSaldo)
-				If dDay.Date = #3/20/2000# Then
-					mesSelecionado = 1
-					anoSelecionado = nAno
-				Else
-					mesSelecionado = dDay.Month
-					anoSelecionado = nAno
-				End If
-				Preencher_dSetPessoa()
-				MostrarMesGridLivro(mesSelecionado, anoSelecionado)
-				formLoading = False
-				tabES.SelectedTab = tabSaida
-				tabES.SelectedTab = tabEntrada
-			End If
-		End If
-	End Sub
-
-	''' <summary>
 	''' Has no Handles clause. Holding Shift at start keeps the default position and size instead of
 	''' the saved ones.
 	''' </summary>
@@ -626,7 +591,7 @@ Partial Public Class frmMainFlow
 	''' </summary>
 	Private Function DatabaseFirebird_Embedded() As Boolean
 		Dim strDirectoryFlivro As String = Application.StartupPath
-		Dim strFileLivro As String = strDirectoryFlivro & "\" & "flivro.fdb"
+		Dim strFileLivro As String = strDirectoryFlivro & "/" & "flivro.fdb"
 		Dim myFileSecure As New FileInfo(strFileLivro)
 
 		If myFileSecure.Exists Then

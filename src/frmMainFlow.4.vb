@@ -1,7 +1,6 @@
 Partial Public Class frmMainFlow
     Inherits System.Windows.Forms.Form
 
-    Dim cliqueSair As Boolean
 
     Private Sub exclOLD_frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -756,6 +755,22 @@ Partial Public Class frmMainFlow
 
         InsertSaldo_com_dSetSaldo()
 
+    End Sub
+
+    Private Sub ExcluirTable(ByVal nomeTabela As String)
+        'Desc: desfaz a inclusao do ano - exclui a table e seu generator
+        Dim arrComandos() As String = {"DROP TABLE " & nomeTabela, "DROP GENERATOR GEN_" & nomeTabela}
+        For Each strComando As String In arrComandos
+            Try
+                myConexaoF.Open()
+                Dim dCmnd As New FbCommand(strComando, myConexaoF)
+                dCmnd.ExecuteNonQuery()
+            Catch ex As Exception
+            Finally
+                myConexaoF.Close()
+            End Try
+        Next
+        PreencherdSetGenerator_dSetTrigger()
     End Sub
 
     ''' <summary>

@@ -51,7 +51,7 @@ Partial Public Class frmMainFlow
         ' intMes runs from 0 to 11 as an index into arrDiasDoMes. February is index 1.
         For intMes = 0 To 11
 
-            intDiaMes = arrDiasDoMes.Item(intMes)
+            intDiaMes = arrDiasDoMes(intMes)
             ' Only divisibility by 4 is tested. For example, 2020 Mod 4 = 0 gives February 29
             ' days, and 2017 Mod 4 = 1 keeps the table value.
             intMesBissexto = ano Mod 4
@@ -100,7 +100,7 @@ Partial Public Class frmMainFlow
 
         For intMes = 0 To 11
 
-            intDiaMes = arrDiasDoMes.Item(intMes)
+            intDiaMes = arrDiasDoMes(intMes)
             intMesBissexto = ano Mod 4
             ' intMesBissexto será zero se ano é bissexto Operador Mod =resto da divisão inteira de 2017 por 4
             ' intMesBissexto=1 no ano 2017
@@ -129,7 +129,7 @@ Partial Public Class frmMainFlow
         ' The year is written to the database first and then reloaded into dSetLivro, so the
         ' in-memory table reflects what was stored.
         dSetLivroParaBdados()
-        TableLivro_para_dSetLivro()
+        PreencherDSetLivro()
 
         ' After a year is created, the view points to its first month.
         mesSelecionado = 1
@@ -346,6 +346,25 @@ Partial Public Class frmMainFlow
     Private Sub tstPropriedade_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstPropriedade.Click
 
         PropriedadesDoLivro()
+    End Sub
+
+    Private Sub PropriedadesDoLivro()
+        'Desc: propriedades do livro aberto
+        If String.IsNullOrEmpty(strSaldoVersao) Then Return
+        frmPropriedades.ShowDialog()
+    End Sub
+
+    Private Sub PreencherComboPessoa()
+        'Desc: clientes na ordem de dSetPessoa, SelectedIndex = row
+        cmbPessoaE.Items.Clear()
+        cmbPessoaS.Items.Clear()
+        If dSetPessoa.Tables.Count <= 0 Then Return
+        For Each rowPessoa As DataRow In dSetPessoa.Tables(0).Rows
+            cmbPessoaE.Items.Add(Convert.ToString(rowPessoa.Item(1)))
+            cmbPessoaS.Items.Add(Convert.ToString(rowPessoa.Item(1)))
+        Next
+        cmbPessoaE.SelectedIndex = -1
+        cmbPessoaS.SelectedIndex = -1
     End Sub
 
     Private Sub LimparPnlS()

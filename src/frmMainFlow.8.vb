@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class frmMainFlow
     Inherits Form
 
-    Private diaFound As String
     ''' <summary>
     ''' Searches the yearly Saldo tables for a stored balance, starting with the table for yyyy. It
     ''' returns False only when reading a found value throws. If nothing is found it returns True
@@ -571,5 +570,95 @@ Partial Public Class frmMainFlow
             myConexao.Close()
             Cursor.Current = System.Windows.Forms.Cursors.Default 'Volta o cursor com o padrão
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets the access password kept in autor.dll; the next start asks for it. A password other
+    ''' than the master one must be given first.
+    ''' </summary>
+    Private Sub mnuSenha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSenha.Click, tstSegurança.Click
+        Dim strSenhaAtual As String = LerSenha_DLL()
+        If strSenhaAtual <> String.Empty And strSenhaAtual <> strSenhaMaster Then
+            Dim frmSenha As New frmSenhaCheck
+            frmSenha.ShowDialog()
+            If Convert.ToInt32(arrSenha.GetValue(1)) <> 1 Then Exit Sub
+        End If
+
+        Dim frmNova As New frmSenhaNova
+        If frmNova.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim strNovaSenha As String = frmNova.txtSenha.Text
+        If strNovaSenha <> frmNova.txtConfirmar.Text Then
+            MsgBox("As senhas digitadas não conferem.", MsgBoxStyle.Information, "Senha inválida...")
+            Exit Sub
+        End If
+        If Not CriticarSenha(strNovaSenha) Then Exit Sub
+
+        If CriarArquivoSenha_DLL(strNovaSenha) Then
+            MsgBox("Senha de acesso gravada com sucesso!" & vbCrLf & _
+                   "A nova senha será pedida ao iniciar o programa.", MsgBoxStyle.Information, "Senha de acesso...")
+        Else
+            MsgBox("ATENÇÃO: Operação NÃO realizada!!", MsgBoxStyle.Critical, "ERRO...")
+        End If
+    End Sub
+
+    Private Sub mnuObterSerial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuObterSerial.Click
+        If versaoClient Then
+            frmShare2_client.ShowDialog()
+        Else
+            frmShare2.ShowDialog()
+        End If
+    End Sub
+
+    Private Sub mnuEntrarSerial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEntrarSerial.Click
+        frmEntrarSerial.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Copies flivro.fdb to Backup/FLIVRO_yyyy_MM_dd.FDB, with "(n)" added when that name is taken.
+    ''' </summary>
+    Private Sub mnuCopiarBD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCopiarBD.Click, tstBackup.Click
+        salvarES = SalvarESeditada()
+        If salvarES Then Exit Sub
+
+        Dim pathBackup As String = Application.StartupPath & "/Backup"
+        Dim strArquivo As String
+        Try
+            System.IO.Directory.CreateDirectory(pathBackup)
+            strArquivo = pathBackup & "/" & CriarNomeBackup("flivro.fdb") & ".FDB"
+            ' The connection string turns pooling on: the pooled connection is released first.
+            FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
+            System.IO.File.Copy(Application.StartupPath & "/flivro.fdb", strArquivo)
+        Catch ex As Exception
+            MsgBox("ATENÇÃO: Operação NÃO realizada!!" + vbCrLf + "O sistema retornou: -CopiarBD- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
+            Exit Sub
+        End Try
+        MsgBox("Cópia de segurança criada:" & vbCrLf & strArquivo, MsgBoxStyle.Information, "Backup...")
+    End Sub
+
+    ''' <summary>
+    ''' Copies a chosen backup over flivro.fdb, then ends the program, which must be started again.
+    ''' Also reached when the start found no database.
+    ''' </summary>
+    Private Sub mnuRestaurarBD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRestaurarBD.Click
+        Dim dlgBackup As New OpenFileDialog
+        dlgBackup.Title = "Restaurar Banco de Dados..."
+        dlgBackup.InitialDirectory = Application.StartupPath & "/Backup"
+        dlgBackup.Filter = "Cópia do banco de dados (*.FDB)|*.FDB;*.fdb"
+        If dlgBackup.ShowDialog() <> DialogResult.OK Then Exit Sub
+
+        Dim retorno As MsgBoxResult
+        retorno = MsgBox("O banco de dados atual será substituído pela cópia:" & vbCrLf & dlgBackup.FileName & vbCrLf & _
+                         "Continua...??", MsgBoxStyle.Question + MsgBoxStyle.OkCancel, "Restaurar Banco de Dados...")
+        If retorno = MsgBoxResult.Cancel Then Exit Sub
+
+        Try
+            FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
+            System.IO.File.Copy(dlgBackup.FileName, Application.StartupPath & "/flivro.fdb", True)
+        Catch ex As Exception
+            MsgBox("ATENÇÃO: Operação NÃO realizada!!" + vbCrLf + "O sistema retornou: -RestaurarBD- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
+            Exit Sub
+        End Try
+        MsgBox("Banco de dados restaurado." & vbCrLf & "Reinicie o aplicativo.", MsgBoxStyle.Information, "Reiniciar...")
+        End
     End Sub
 End Class

@@ -3,6 +3,7 @@ Option Compare Text
 Imports System.Globalization
 Imports System.IO
 Imports System.Data.OleDb
+Imports FirebirdSql.Data.FirebirdClient
 Imports System.Data.OleDb.OleDbCommand
 Imports GarvaTix.ModuloLivro
 Imports GarvaTix.ConvertToBytes
@@ -396,7 +397,7 @@ Partial Public Class frmMainFlow
         ' The database file must exist in the application's startup folder, or the operation stops
         ' before any prompt.
         Dim conP As String = Application.StartupPath
-        conP &= "\flivro.fdb"
+        conP &= "/flivro.fdb"
         Dim FlivroDB As New FileInfo(conP)
 
         If Not FlivroDB.Exists Then
@@ -444,6 +445,33 @@ Partial Public Class frmMainFlow
         ' Table names are "Saldo" plus a four-digit year, so the characters from index 5 are the
         ' year. For example, "Saldo2024".Substring(5, 4) gives "2024".
         anoDelete = CInt(strSaldoVersao.Substring(5, 4))
+
+        Cursor = Cursors.WaitCursor
+        'Excluir da EntradaSaida
+        Dim cmdDelete As New FbCommand("DELETE FROM " & strEntradaSaidaVersao, myConexaoF)
+        Try
+            myConexaoF.Open()
+            cmdDelete.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox("Negado acesso ao banco de dados. O sistema retornou: " & vbCrLf & ex.Message, _
+                   MsgBoxStyle.Information, "ERRO...")
+            Cursor = Cursors.Default
+            Exit Sub
+        Finally
+            myConexaoF.Close()
+        End Try
+
+        ' Every Saldo row keeps its day: SaldoAtual (column 2) becomes null and Historico (column
+        ' 3) empty. SaldoAnterior is not touched.
+        If dSetSaldo.Tables.Count > 0 Then
+            dSetSaldo.Tables.Clear()
+        End If
+        Preencher_dSetSaldo(strSaldoVersao)
+        For i As Integer = 0 To dSetSaldo.Tables(0).Rows.Count - 1
+            dSetSaldo.Tables(0).Rows(i).Item(2) = DBNull.Value
+            dSetSaldo.Tables(0).Rows(i).Item(3) = ""
+        Next
+        UpdateSaldo_com_dSetSaldo()
 
         MostrarMesGridLivro(1, anoDelete)
         MsgBox("Todos os registros do Livro Caixa foram apagados.", MsgBoxStyle.Information, "Livro Caixa limpo...")
@@ -560,126 +588,6 @@ Partial Public Class frmMainFlow
         MostrarMesGridLivro(1, ano1)
 
         MsgBox("Todos os registros do Livro Caixa foram apagados.", MsgBoxStyle.Information, "Livro Caixa limpo...")
-    End Sub
-
-    Private Sub ZerarLinhaSelecionada()
-        ' A negative intIdLivro means no Livro row is selected. The button stays disabled until
-        ' one is.
-        If intIdLivro < 0 Then
-            btnZerarLinha.Enabled = False
-            Exit Sub
-        End If
-        Dim mRes As MsgBoxResult
-        mRes = MsgBox("As entradas e saídas da linha selecionada serão zeradas." _
-                         & vbCrLf & _
-                         "Continua??", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Zerar entradas e saídas...")
-        If mRes = MsgBoxResult.Cancel Then
-            Exit Sub
-        End If
-
-        Dim frmSenha As New frmSenhaCheck
-        frmSenha.ShowDialog()
-
-        Dim Ok As Integer
-        Dim ano As Integer
-        Dim mes As Integer
-        Dim strComando As String
-        Dim myCmd As OleDbCommand
-
-        ano = CInt(arrSenha.GetValue(0))
-        Ok = CInt(arrSenha.GetValue(1))
-        mes = CInt(arrSenha.GetValue(2))
-        ' Nothing is changed unless frmSenhaCheck set the success flag in arrSenha(1) to 1.
-        If Ok <> 1 Then
-            Exit Sub
-        End If
-        ' The Livro row is kept but cleared to NULL values, so its IdLivro stays valid while the
-        ' grid is rebuilt.
-        strComando = "UPDATE livro SET historico=parHistorico, entrada=parEntrada, saida=parSaida,saldo=parSaldo WHERE IdLivro=parIdLivro"
-        myCmd = New OleDbCommand(strComando, myConexao)
-        myCmd.Parameters.Add("parHistorico", OleDbType.Char, 1).Value = ""
-        myCmd.Parameters.Add("parEntrada", OleDbType.Numeric).Value = DBNull.Value
-        myCmd.Parameters.Add("parSaida", OleDbType.Numeric).Value = DBNull.Value
-        myCmd.Parameters.Add("parSaldo", OleDbType.Numeric).Value = DBNull.Value
-        ' Parameters are bound by position, so parIdLivro must stay last to match the WHERE
-        ' placeholder.
-        myCmd.Parameters.Add("parIdLivro", OleDbType.Numeric).Value = intIdLivro
-
-        Dim intRowsAff As Integer
-        Try
-            myConexao.Open()
-            intRowsAff = myCmd.ExecuteNonQuery()
-            ' Zero rows means intIdLivro matched nothing. The routine stops before touching
-            ' EntradaSaida.
-            If intRowsAff <= 0 Then
-                MsgBox("ERRO - linha NÃO foi excluída." & vbCrLf & _
-                       "Tente novamente após reiniciar o aplicativo. ", _
-                        MsgBoxStyle.Information, "ERRO no banco de dados...")
-                Exit Sub
-            End If
-        Catch ex As Exception
-            MsgBox("ERRO - linha NÃO foi excluída." & vbCrLf & _
-                   "Tente novamente após reiniciar o aplicativo. O sistema retornou: " & _
-                   "-btnExcluirLinha:" & vbCrLf & _
-                   ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
-            Exit Sub
-        Finally
-            myConexao.Close()
-            Cursor.Current = Cursors.Default
-        End Try
-
-        Dim myCmde As OleDbCommand
-        ' The detail rows of the cleared line are removed only after the Livro update succeeded. A
-        ' failure here is ignored.
-        strComando = "Delete    FROM entradasaida WHERE IdLivro=parIdLivro"
-        myCmde = New OleDbCommand(strComando, myConexao)
-        myCmde.Parameters.Add("parIdLivro", OleDbType.Integer).Value = intIdLivro
-        Try
-            myConexao.Open()
-            Dim valor As Integer
-            valor = myCmde.ExecuteNonQuery()
-        Catch ex As Exception
-
-        Finally
-            myConexao.Close()
-
-        End Try
-
-        ' dSetLivro is reloaded before the balances are recomputed, so NewUpdateTodosSaldos sees
-        ' the cleared row.
-        PreencherDSetLivro()
-
-        Dim arrResult As Array
-        Dim mesUM As Integer
-        Dim anoUM As Integer
-        Dim diaM As Integer
-        arrResult = GetDiaMovimentoInicialFinal()
-        diaM = CInt(arrResult.GetValue(3))
-        mesUM = CInt(arrResult.GetValue(4))
-        anoUM = CInt(arrResult.GetValue(5))
-        Dim diaref As String
-        ' Builds a day/month/year string, for example "5/3/2024". Date.Parse reads it with the
-        ' current culture, and a parse failure is ignored.
-        diaref = CStr(diaM) & "/" & CStr(mesUM) & "/" & CStr(anoUM)
-        Dim dataRef As Date
-        Try
-            dataRef = Date.Parse(diaref)
-        Catch ex As Exception
-        End Try
-        'atualizar saldos
-        cliqueZerarLinha = True
-        NewUpdateTodosSaldos()
-        cliqueZerarLinha = False
-        'atualizar dataset
-        UpdateLivro_com_dSetLivro()
-
-
-        ' cliqueGridLivro is held False only while the grid is repositioned, then set back to
-        ' True.
-        cliqueGridLivro = False
-        'reposicionar mesAno
-        MostrarMesGridLivro(mesSelecionado, anoSelecionado)
-        cliqueGridLivro = True
     End Sub
 
 End Class

@@ -394,7 +394,7 @@ Public Class frmRecibo
         strLocal = "Cidade-Estado, "
         Dim criarDoZero As Boolean
         Dim diretorio As String = Application.StartupPath
-        Dim docXml As String = diretorio + "\recibo.xml"
+        Dim docXml As String = diretorio + "/recibo.xml"
         Dim file As New FileInfo(docXml)
 
         ' Emptied first because this runs on every radio click, and ReadXml into an existing
@@ -642,7 +642,7 @@ Public Class frmRecibo
                     dSetReciboXml.Tables(0).Rows(0).Item(0) = Trim(txtNomeEmitente.Text)
                     dSetReciboXml.Tables(0).Rows(0).Item(1) = Trim(txtLocal.Text)
                     Dim diretorio As String = Application.StartupPath
-                    Dim docXml As String = diretorio + "\recibo.xml"
+                    Dim docXml As String = diretorio + "/recibo.xml"
                     dSetReciboXml.WriteXml(docXml)
                 Catch ex As Exception
                 End Try
