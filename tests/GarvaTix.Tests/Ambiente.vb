@@ -28,7 +28,7 @@ Public Module Ambiente
             File.Delete(Path.Combine(Pasta, arquivo))
         Next
         If Directory.Exists(Path.Combine(Pasta, "Backup")) Then Directory.Delete(Path.Combine(Pasta, "Backup"), True)
-        Dim modelo As String = Path.Combine(Path.GetTempPath(), "garvatix_modelo_" & ano & ".fdb")
+        Dim modelo As String = Path.Combine(Pasta, "modelo_" & ano & ".fdb")
         If Not File.Exists(modelo) Then CriarBanco(modelo, ano)
         File.Copy(modelo, Path.Combine(Pasta, "flivro.fdb"))
         Mensagens.Clear()
@@ -127,6 +127,14 @@ Public Module Ambiente
     Public Sub AoAbrir(nomeFormulario As String, acao As Action(Of Form))
         If Not acoes.ContainsKey(nomeFormulario) Then acoes(nomeFormulario) = New Queue(Of Action(Of Form))
         acoes(nomeFormulario).Enqueue(acao)
+    End Sub
+
+    ''' <summary>Clique do usuario numa linha da grade: MouseDown e depois a linha selecionada.</summary>
+    Public Sub ClicarLinha(grade As DataGridView, linha As Integer)
+        Dim onMouseDown = GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+        onMouseDown.Invoke(grade, {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+        grade.CurrentCell = grade.Rows(linha).Cells(grade.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+        Esperar(100)
     End Sub
 
     Public Sub Esperar(Optional milissegundos As Integer = 300)
