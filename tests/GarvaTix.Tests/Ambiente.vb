@@ -18,37 +18,63 @@ Public Module Ambiente
     Private acoes As New Dictionary(Of String, Queue(Of Action(Of Form)))
     Private emAndamento As New HashSet(Of Form)
     Private WithEvents relogio As Windows.Forms.Timer
+    Private bancosLimpos As Boolean
+    Private guardas As New List(Of FbConnection)
 
-    ''' <summary>Um banco novo (flivro.sql; ano troca o livro 2026 por outro) e nenhum arquivo de configuracao, senha ou serial.</summary>
-    Public Sub NovoBanco(Optional ano As Integer = 2026)
+    ''' <summary>Um banco novo (flivro.sql com o livro de cada ano pedido; sem anos, 2026) e nenhum arquivo de configuracao, senha ou serial.</summary>
+    Public Sub NovoBanco(ParamArray anos() As Integer)
+        If anos.Length = 0 Then anos = {2026}
         Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-BR")
         FbConnection.ClearAllPools()
-        For Each arquivo In {"flivro.fdb", "rfConfig_server.txt", "rfConfig_cliente.txt", "autor.dll", "nrfthor.dll", "serialKey.txt", "recibo.xml"}
+        ' Cada teste tem seu banco em usados/, e flivro.fdb e uma ligacao para ele: o Firebird
+        ' embutido guarda cada banco aberto pelo caminho, e um banco fica aberto ate o fim do
+        ' processo (veja guarda abaixo).
+        Dim usados As String = Path.Combine(Pasta, "usados")
+        If Not bancosLimpos AndAlso Directory.Exists(usados) Then Directory.Delete(usados, True)
+        bancosLimpos = True
+        Directory.CreateDirectory(usados)
+        File.Delete(Path.Combine(Pasta, "flivro.fdb"))
+        For Each arquivo In {"rfConfig_server.txt", "rfConfig_cliente.txt", "autor.dll", "nrfthor.dll", "serialKey.txt", "recibo.xml"}
             File.Delete(Path.Combine(Pasta, arquivo))
         Next
         If Directory.Exists(Path.Combine(Pasta, "Backup")) Then Directory.Delete(Path.Combine(Pasta, "Backup"), True)
-        Dim modelo As String = Path.Combine(Pasta, "modelo_" & ano & ".fdb")
-        If Not File.Exists(modelo) Then CriarBanco(modelo, ano)
-        File.Copy(modelo, Path.Combine(Pasta, "flivro.fdb"))
+        Dim modelo As String = Path.Combine(Pasta, "modelo_" & String.Join("_", anos) & ".fdb")
+        If Not File.Exists(modelo) Then CriarBanco(modelo, anos)
+        Dim banco As String = Path.Combine(usados, Guid.NewGuid().ToString() & ".fdb")
+        File.Copy(modelo, banco)
+        Process.Start("ln", "-s " & banco & " " & Path.Combine(Pasta, "flivro.fdb")).WaitForExit()
+        ' Uma conexao fica aberta ate o fim do processo: sob o Mono, o Firebird embutido trava ao
+        ' fechar o banco na ultima desconexao, e cada teste solta o pool com ClearAllPools.
+        Dim guarda As New FbConnection(Conexao)
+        guarda.Open()
+        guardas.Add(guarda)
         Mensagens.Clear()
         Dialogos.Clear()
         respostasMsg.Clear()
         acoes.Clear()
     End Sub
 
-    Public Sub CriarBanco(arquivo As String, ano As Integer)
+    ''' <summary>Cria o banco por isql-fb: o esquema de flivro.sql com o primeiro ano e, para os demais, so as tabelas do livro.</summary>
+    Public Sub CriarBanco(arquivo As String, anos() As Integer)
         Dim sql As String = File.ReadAllText(Path.Combine(Pasta, "flivro.sql"))
-        sql = sql.Replace("2025", CStr(ano - 1)).Replace("2026", CStr(ano))
+        Dim livro As String = sql.Substring(sql.IndexOf("CREATE TABLE EntradaSaida2026"))
         Dim psi As New ProcessStartInfo("isql-fb", "-q -bail") With {.UseShellExecute = False, .RedirectStandardInput = True}
         Using p As Process = Process.Start(psi)
             p.StandardInput.WriteLine("CREATE DATABASE '" & arquivo & "' USER 'SYSDBA' PASSWORD 'masterkey';")
-            p.StandardInput.Write(sql)
+            p.StandardInput.Write(DoAno(sql, anos(0)))
+            For Each ano In anos.Skip(1)
+                p.StandardInput.Write(DoAno(livro, ano))
+            Next
             p.StandardInput.Close()
             p.WaitForExit()
             If p.ExitCode <> 0 Then Throw New Exception("isql-fb falhou: " & p.ExitCode)
         End Using
     End Sub
+
+    Private Function DoAno(sql As String, ano As Integer) As String
+        Return sql.Replace("2025", CStr(ano - 1)).Replace("2026", CStr(ano))
+    End Function
 
     Public ReadOnly Property Conexao As String
         Get
@@ -181,18 +207,3 @@ Public Module Ambiente
     End Function
 End Module
 
-Public Module Livros
-    ''' <summary>Inclui no banco do teste as tabelas de mais um livro (o livro de flivro.sql com outro ano).</summary>
-    Public Sub IncluirLivro(ano As Integer)
-        FbConnection.ClearAllPools()
-        Dim sql As String = File.ReadAllText(Path.Combine(Pasta, "flivro.sql"))
-        sql = "SET SQL DIALECT 3;" & vbLf & sql.Substring(sql.IndexOf("CREATE TABLE EntradaSaida2026")).Replace("2025", CStr(ano - 1)).Replace("2026", CStr(ano))
-        Dim psi As New ProcessStartInfo("isql-fb", "-q -bail -user SYSDBA """ & Path.Combine(Pasta, "flivro.fdb") & """") With {.UseShellExecute = False, .RedirectStandardInput = True}
-        Using p As Process = Process.Start(psi)
-            p.StandardInput.Write(sql)
-            p.StandardInput.Close()
-            p.WaitForExit()
-            If p.ExitCode <> 0 Then Throw New Exception("isql-fb falhou: " & p.ExitCode)
-        End Using
-    End Sub
-End Module

@@ -32,8 +32,7 @@ Public Class InicioTests
 
     <Fact>
     Public Sub Dois_livros_listados_e_o_mais_recente_aberto()
-        NovoBanco(2025)
-        IncluirLivro(2026)
+        NovoBanco(2025, 2026)
         Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (40, 'Venda', 10, 'T')")
         Dim frm = Iniciar()
         Assert.Equal({"LivroCaixa2025", "LivroCaixa2026"}, frm.mnuAbrirMultiLivro.Items.Cast(Of String).ToArray())
