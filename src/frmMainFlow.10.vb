@@ -244,7 +244,7 @@ Partial Public Class frmMainFlow
         strDirBase = Application.StartupPath
         ' The database file is expected beside the executable. It is checked before any connection
         ' is attempted.
-        strDirBase = strDirBase + "/FLIVRO.FDB"
+        strDirBase = strDirBase + "/flivro.fdb"
         fiCaminho = New FileInfo(strDirBase)
         If fiCaminho.Exists = False Then
             MsgBox("Banco de dados inexistente ou corrompido." + vbCrLf + _

@@ -490,4 +490,33 @@ Partial Public Class frmMainFlow
         Next i
     End Sub
 
+    Private Sub mnuEmpresa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEmpresa.Click
+        frmEmpresa.ShowDialog()
+    End Sub
+
+    Private Sub mnuCliente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCliente.Click, tstPessoa.Click
+        frmPessoa.ShowDialog()
+        Preencher_dSetPessoa()
+        PreencherComboPessoa()
+    End Sub
+
+    ''' <summary>
+    ''' Só inclui (apenasInsPessoa); gravado o cliente, frmPessoa fecha com OK e o cliente novo, o de
+    ''' maior IdPessoa, fica escolhido no cmbPessoa desta aba.
+    ''' </summary>
+    Private Sub picPessoaE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPessoaE.Click, picPessoaS.Click
+        Dim cmbPessoa As ComboBox = cmbPessoaE
+        If sender Is picPessoaS Then cmbPessoa = cmbPessoaS
+        apenasInsPessoa = True
+        Dim resPessoa As DialogResult = frmPessoa.ShowDialog()
+        Preencher_dSetPessoa()
+        PreencherComboPessoa()
+        If resPessoa <> DialogResult.OK Then Exit Sub
+        Dim intNova As Integer = 0
+        For i As Integer = 1 To dSetPessoa.Tables(0).Rows.Count - 1
+            If CInt(dSetPessoa.Tables(0).Rows(i).Item(0)) > CInt(dSetPessoa.Tables(0).Rows(intNova).Item(0)) Then intNova = i
+        Next i
+        cmbPessoa.SelectedIndex = intNova
+    End Sub
+
 End Class

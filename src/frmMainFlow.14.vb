@@ -277,7 +277,19 @@ Partial Public Class frmMainFlow
         frmRelatorio.ShowDialog()
     End Sub
 
-    Private Sub tstHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstListagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstListagem.Click
+        'o relatório é escolhido em frmRelatorio
+        frmRelatorio.cmbMes.SelectedIndex = mesSelecionado - 1
+        frmRelatorio.ShowDialog()
+    End Sub
+
+    Private Sub tstRecibo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstRecibo.Click
+        salvarES = SalvarESeditada()
+        If salvarES Then Exit Sub
+        frmRecibo.ShowDialog()
+    End Sub
+
+    Private Sub tstHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHistorico.Click
         'no save
         'no verificação dos saldos
         frmHistorico2.Show()

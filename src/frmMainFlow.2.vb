@@ -90,8 +90,8 @@ Partial Public Class frmMainFlow
             btnNovaS.PerformClick()
             Return True
         End If
-        If btnExcluirE.Focused = True Then
-            btnExcluirE.PerformClick()
+        If btnExcluirS.Focused = True Then
+            btnExcluirS.PerformClick()
             Return True
         End If
         If btnAtualizarLC.Focused = True Then

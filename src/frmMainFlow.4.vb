@@ -163,12 +163,12 @@ Partial Public Class frmMainFlow
 
             Case Keys.Enter
 
-                If DirectCast(sender, TextBox).Name.Equals("ValorE") Then
+                If DirectCast(sender, TextBox).Name.Equals("txtValorE") Then
                     btnSalvarE.Focus()
 
                 End If
 
-                If DirectCast(sender, TextBox).Name.Equals("ValorS") Then
+                If DirectCast(sender, TextBox).Name.Equals("txtValorS") Then
                     btnSalvarS.Focus()
 
                 End If

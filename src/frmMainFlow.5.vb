@@ -803,4 +803,230 @@ Partial Public Class frmMainFlow
         intIdPessoa = -1
 
     End Sub
+    '********************************************************************************************
+    ' Entradas e Saídas do dia: editadas na memória, gravadas no livro com Atualizar LivroCaixa
+    Private Sub btnNovaE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovaE.Click
+        ConfigurarNovaEntrada()
+    End Sub
+
+    Private Sub btnNovaS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovaS.Click
+        ConfigurarNovaSaida()
+    End Sub
+
+    Private Sub dGridEntrada_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dGridEntrada.MouseDown
+        cliqueGridEntrada = True
+    End Sub
+
+    Private Sub dGridSaida_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dGridSaida.MouseDown
+        cliqueGridSaida = True
+    End Sub
+
+    Private Sub dGridEntrada_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dGridEntrada.SelectionChanged
+        'Desc: só a linha clicada pelo usuário vai para a edição
+        If formLoading Or Not cliqueGridEntrada Then Exit Sub
+        If dGridEntrada.SelectedRows.Count = 0 Then Exit Sub
+        cliqueGridEntrada = False
+        Dim rowE As DataRow = DirectCast(dGridEntrada.SelectedRows(0).DataBoundItem, DataRowView).Row
+
+        cmbHistoricoE.Text = Convert.ToString(rowE.Item("HistoricoES"))
+        lblIdHistoricoE.Text = Convert.ToString(rowE.Item("IdHistorico"))
+        txtHistoricoEC.Text = Convert.ToString(rowE.Item("HistoricoComplementar"))
+        txtValorE.Text = Format(Convert.ToDecimal(rowE.Item("ValorES")), "###,###,##0.00")
+        cmbPessoaE.SelectedIndex = GetIndexPessoa(rowE.Item("IdPessoa"))
+
+        novaEntrada = False
+        indexGridE = dGridEntrada.SelectedRows(0).Index
+        btnExcluirE.Enabled = True
+    End Sub
+
+    Private Sub dGridSaida_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dGridSaida.SelectionChanged
+        If formLoading Or Not cliqueGridSaida Then Exit Sub
+        If dGridSaida.SelectedRows.Count = 0 Then Exit Sub
+        cliqueGridSaida = False
+        Dim rowS As DataRow = DirectCast(dGridSaida.SelectedRows(0).DataBoundItem, DataRowView).Row
+
+        cmbHistoricoS.Text = Convert.ToString(rowS.Item("HistoricoES"))
+        lblIdHistoricoS.Text = Convert.ToString(rowS.Item("IdHistorico"))
+        txtHistoricoSC.Text = Convert.ToString(rowS.Item("HistoricoComplementar"))
+        txtValorS.Text = Format(Convert.ToDecimal(rowS.Item("ValorES")), "###,###,##0.00")
+        cmbPessoaS.SelectedIndex = GetIndexPessoa(rowS.Item("IdPessoa"))
+
+        novaSaida = False
+        indexGridS = dGridSaida.SelectedRows(0).Index
+        btnExcluirS.Enabled = True
+    End Sub
+
+    Private Function GetIndexPessoa(ByVal idPessoa As Object) As Integer
+        'Desc: linha de dSetPessoa (= SelectedIndex de cmbPessoa) do cliente; -1 sem cliente
+        If dSetPessoa.Tables.Count <= 0 Then Return -1
+        For i As Integer = 0 To dSetPessoa.Tables(0).Rows.Count - 1
+            If dSetPessoa.Tables(0).Rows(i).Item(0).Equals(idPessoa) Then Return i
+        Next
+        Return -1
+    End Function
+
+    Private Sub cmbHistoricoE_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbHistoricoE.SelectedIndexChanged
+        lblIdHistoricoE.Text = ""
+        If cmbHistoricoE.SelectedIndex >= 0 Then
+            lblIdHistoricoE.Text = Convert.ToString(dSetHistoricoE.Tables(0).Rows(cmbHistoricoE.SelectedIndex).Item(0))
+        End If
+        btnSalvarE.Enabled = True
+    End Sub
+
+    Private Sub cmbHistoricoS_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbHistoricoS.SelectedIndexChanged
+        lblIdHistoricoS.Text = ""
+        If cmbHistoricoS.SelectedIndex >= 0 Then
+            lblIdHistoricoS.Text = Convert.ToString(dSetHistoricoS.Tables(0).Rows(cmbHistoricoS.SelectedIndex).Item(0))
+        End If
+        btnSalvarS.Enabled = True
+    End Sub
+
+    Private Sub cmbPessoaE_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPessoaE.SelectedIndexChanged
+        lblIdPessoaE.Text = ""
+        txtCpfCnpjE.Text = ""
+        If cmbPessoaE.SelectedIndex >= 0 Then
+            lblIdPessoaE.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(cmbPessoaE.SelectedIndex).Item(0))
+            txtCpfCnpjE.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(cmbPessoaE.SelectedIndex).Item(3))
+        End If
+        btnSalvarE.Enabled = True
+    End Sub
+
+    Private Sub cmbPessoaS_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPessoaS.SelectedIndexChanged
+        lblIdPessoaS.Text = ""
+        txtCpfCnpjS.Text = ""
+        If cmbPessoaS.SelectedIndex >= 0 Then
+            lblIdPessoaS.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(cmbPessoaS.SelectedIndex).Item(0))
+            txtCpfCnpjS.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(cmbPessoaS.SelectedIndex).Item(3))
+        End If
+        btnSalvarS.Enabled = True
+    End Sub
+
+    Private Sub cmbPessoa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPessoaE.KeyPress, cmbPessoaS.KeyPress
+        'Desc: lista de escolha: a tecla só leva a um cliente com essa inicial. Sob o Mono a lista já
+        'moveu a escolha antes deste evento.
+        Dim cmbPessoa As ComboBox = DirectCast(sender, ComboBox)
+        If Convert.ToString(cmbPessoa.SelectedItem).StartsWith(e.KeyChar.ToString, StringComparison.CurrentCultureIgnoreCase) Then Exit Sub
+        Dim indice As Integer = cmbPessoa.FindString(e.KeyChar.ToString)
+        If indice >= 0 Then cmbPessoa.SelectedIndex = indice
+        e.Handled = True
+    End Sub
+
+    Private Sub picLimparCmbClienteE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLimparCmbClienteE.Click
+        cmbPessoaE.SelectedIndex = -1
+        txtCpfCnpjE.Text = ""
+        lblIdPessoaE.Text = ""
+        intIdPessoa = -1
+        btnSalvarE.Enabled = True
+    End Sub
+
+    Private Sub picLimparCmbClienteS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLimparCmbClienteS.Click
+        cmbPessoaS.SelectedIndex = -1
+        txtCpfCnpjS.Text = ""
+        lblIdPessoaS.Text = ""
+        intIdPessoa = -1
+        btnSalvarS.Enabled = True
+    End Sub
+
+    Private Sub btnSalvarE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalvarE.Click
+        'Desc: salva a entrada editada na listagem; o livro muda com Atualizar LivroCaixa
+        Dim valorE As Decimal = 0
+        Decimal.TryParse(txtValorE.Text, valorE)
+        If valorE <= 0 Or Trim(cmbHistoricoE.Text) = "" Then
+            MsgBox("Entre com o histórico e o valor da entrada." & vbCrLf & "O valor deve ser maior que zero.", MsgBoxStyle.Information, "Preencher...")
+            Exit Sub
+        End If
+        If Not ValidarSalvarEdicao("E") Then Exit Sub
+
+        Dim rowE As DataRow
+        If novaEntrada Then
+            rowE = dSetEntrada.Tables(0).NewRow
+        Else
+            rowE = DirectCast(dGridEntrada.Rows(indexGridE).DataBoundItem, DataRowView).Row
+        End If
+        rowE.Item("IdSaldo") = intIdLivro
+        rowE.Item("HistoricoES") = Trim(cmbHistoricoE.Text)
+        rowE.Item("HistoricoComplementar") = txtHistoricoEC.Text
+        rowE.Item("ValorES") = valorE
+        rowE.Item("ES") = "T"
+        rowE.Item("IdPessoa") = DBNull.Value
+        If cmbPessoaE.SelectedIndex >= 0 And IsNumeric(lblIdPessoaE.Text) Then rowE.Item("IdPessoa") = CInt(lblIdPessoaE.Text)
+        rowE.Item("IdHistorico") = DBNull.Value
+        If Trim(cmbHistoricoE.Text) = Convert.ToString(cmbHistoricoE.SelectedItem) And IsNumeric(lblIdHistoricoE.Text) Then rowE.Item("IdHistorico") = CInt(lblIdHistoricoE.Text)
+        If novaEntrada Then dSetEntrada.Tables(0).Rows.Add(rowE)
+
+        TotalizarES_dSet()
+        btnAtualizarLC.Enabled = True
+        ConfigurarNovaEntrada()
+    End Sub
+
+    Private Sub btnSalvarS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalvarS.Click
+        'Desc: salva a saída editada na listagem; o livro muda com Atualizar LivroCaixa
+        Dim valorS As Decimal = 0
+        Decimal.TryParse(txtValorS.Text, valorS)
+        If valorS <= 0 Or Trim(cmbHistoricoS.Text) = "" Then
+            MsgBox("Entre com o histórico e o valor da saída." & vbCrLf & "O valor deve ser maior que zero.", MsgBoxStyle.Information, "Preencher...")
+            Exit Sub
+        End If
+        If Not ValidarSalvarEdicao("S") Then Exit Sub
+
+        Dim rowS As DataRow
+        If novaSaida Then
+            rowS = dSetSaida.Tables(0).NewRow
+        Else
+            rowS = DirectCast(dGridSaida.Rows(indexGridS).DataBoundItem, DataRowView).Row
+        End If
+        rowS.Item("IdSaldo") = intIdLivro
+        rowS.Item("HistoricoES") = Trim(cmbHistoricoS.Text)
+        rowS.Item("HistoricoComplementar") = txtHistoricoSC.Text
+        rowS.Item("ValorES") = valorS
+        rowS.Item("ES") = "F"
+        rowS.Item("IdPessoa") = DBNull.Value
+        If cmbPessoaS.SelectedIndex >= 0 And IsNumeric(lblIdPessoaS.Text) Then rowS.Item("IdPessoa") = CInt(lblIdPessoaS.Text)
+        rowS.Item("IdHistorico") = DBNull.Value
+        If Trim(cmbHistoricoS.Text) = Convert.ToString(cmbHistoricoS.SelectedItem) And IsNumeric(lblIdHistoricoS.Text) Then rowS.Item("IdHistorico") = CInt(lblIdHistoricoS.Text)
+        If novaSaida Then dSetSaida.Tables(0).Rows.Add(rowS)
+
+        TotalizarES_dSet()
+        btnAtualizarLC.Enabled = True
+        ConfigurarNovaSaida()
+    End Sub
+
+    Private Sub btnExcluirE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluirE.Click
+        DirectCast(dGridEntrada.Rows(indexGridE).DataBoundItem, DataRowView).Row.Delete()
+        ESexcluida = True
+        TotalizarES_dSet()
+        btnAtualizarLC.Enabled = True
+        ConfigurarNovaEntrada()
+    End Sub
+
+    Private Sub btnExcluirS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluirS.Click
+        DirectCast(dGridSaida.Rows(indexGridS).DataBoundItem, DataRowView).Row.Delete()
+        ESexcluida = True
+        TotalizarES_dSet()
+        btnAtualizarLC.Enabled = True
+        ConfigurarNovaSaida()
+    End Sub
+
+    Private Sub btnAtualizarLC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAtualizarLC.Click
+        'Desc: grava as entradas e saídas do dia e refaz os saldos do livro
+        Cursor = Cursors.WaitCursor
+        If HistoricoModificado Then UpdateHistoricoDoLivro(intIdLivro, indexGridLivro)
+        If Not UpdateEntradaSaida_com_dSetEntrada() OrElse Not UpdateEntradaSaida_com_dSetSaida() Then
+            Cursor = Cursors.Default
+            Exit Sub
+        End If
+
+        RecalcularTodosSaldos()
+        UpdateSaldo_com_dSetSaldo()
+
+        cliqueGridLivro = False
+        MostrarMesGridLivro(mesSelecionado, anoSelecionado)
+        cliqueGridLivro = True
+        SelecionarLinhaGridLivro(intIdLivro)
+
+        ESexcluida = False
+        HistoricoModificado = False
+        btnAtualizarLC.Enabled = False
+        Cursor = Cursors.Default
+    End Sub
 End Class

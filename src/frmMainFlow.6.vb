@@ -324,7 +324,7 @@ Partial Public Class frmMainFlow
     ' IdSaldo takes the value intIdLivro holds while the command is built, so every row written in
     ' this call is linked to that one ledger line. ES is always sent as "T".
     objAdaptadorF.UpdateCommand.Parameters.Add("@IdSaldo", FbDbType.Numeric).Value = intIdLivro
-    objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 25, "HistoricoES")
+    objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 50, "HistoricoES")
     objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoComplementar", FbDbType.VarChar, 255, "HistoricoComplementar")
     Dim myParValorES As FbParameter = objAdaptadorF.UpdateCommand.Parameters.Add("@ValorES", FbDbType.Double)
     myParValorES.SourceColumn = "ValorES"
@@ -342,7 +342,7 @@ Partial Public Class frmMainFlow
     strINSERTsql += " ( IdSaldo, HistoricoES, HistoricoComplementar, ValorES, ES, IdPessoa, IdHistorico) VALUES (@IdSaldo, @HistoricoES, @HistoricoComplementar, @ValorES, @ES, @IdPessoa, @IdHistorico)"
     objAdaptadorF.InsertCommand = New FbCommand(strINSERTsql, myConexaoF)
     objAdaptadorF.InsertCommand.Parameters.Add("@IdSaldo", FbDbType.Numeric).Value = intIdLivro
-    objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 25, "HistoricoES")
+    objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 50, "HistoricoES")
     objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoComplementar", FbDbType.VarChar, 255, "HistoricoComplementar")
     Dim myParValorESIns As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@ValorES", FbDbType.Double)
     myParValorESIns.SourceColumn = "ValorES"
@@ -474,5 +474,102 @@ Partial Public Class frmMainFlow
     End Try
     UpdateEntradaSaida_com_dSetEntradaOLD = True
   End Function
+
+  Private Sub mnuLocalizarValor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLocalizarValor.Click
+    Dim strValor As String
+    Dim decValor As Decimal
+    strValor = Trim(InputBox("Valor da entrada ou saída (ex.: 150,00):", "Localizar valor..."))
+    If strValor = String.Empty Then Exit Sub
+    If Not Decimal.TryParse(strValor, decValor) Then
+      MsgBox("Valor inválido: " & strValor, MsgBoxStyle.Information, "Localizar valor...")
+      Exit Sub
+    End If
+    LocalizarES("E.ValorES = @Procura", FbDbType.Decimal, decValor, "Localizar valor...")
+  End Sub
+
+  Private Sub mnuLocalizarHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLocalizarHistorico.Click
+    Dim strTexto As String
+    strTexto = Trim(InputBox("Parte do histórico da entrada ou saída:", "Localizar histórico..."))
+    If strTexto = String.Empty Then Exit Sub
+    LocalizarES("(E.HistoricoES CONTAINING @Procura OR E.HistoricoComplementar CONTAINING @Procura)", FbDbType.VarChar, strTexto, "Localizar histórico...")
+  End Sub
+
+  ''' <summary>
+  ''' Finds, in day order, the first day after diaFound with an entry or exit that meets strCondicao,
+  ''' shows its month and selects it. diaFound and saldoFound (IdSaldo) keep the hit; when nothing
+  ''' more is found they are cleared, so the next search starts from the beginning of the book.
+  ''' </summary>
+  Private Sub LocalizarES(ByVal strCondicao As String, ByVal tipoProcura As FbDbType, ByVal valorProcura As Object, ByVal strTitulo As String)
+    Dim objIdSaldo As Object = Nothing
+    Dim dteDia As Date
+    salvarES = SalvarESeditada()
+    If salvarES Then Exit Sub
+
+    Dim strSQL As String = "SELECT FIRST 1 S.IdSaldo, S.DiaSaldoAtual FROM " & strSaldoVersao & " AS S INNER JOIN "
+    strSQL &= strEntradaSaidaVersao & " AS E ON S.IdSaldo = E.IdSaldo WHERE " & strCondicao
+    If diaFound <> String.Empty Then strSQL &= " AND S.DiaSaldoAtual > @Dia"
+    strSQL &= " ORDER BY S.DiaSaldoAtual"
+    Dim cmdLocalizar As New FbCommand(strSQL, myConexaoF)
+    cmdLocalizar.Parameters.Add("@Procura", tipoProcura).Value = valorProcura
+    If diaFound <> String.Empty Then cmdLocalizar.Parameters.Add("@Dia", FbDbType.Date).Value = CDate(diaFound)
+    Try
+      myConexaoF.Open()
+      Dim rdrLocalizar As FbDataReader = cmdLocalizar.ExecuteReader()
+      If rdrLocalizar.Read() Then
+        objIdSaldo = rdrLocalizar(0)
+        dteDia = Convert.ToDateTime(rdrLocalizar(1))
+      End If
+      rdrLocalizar.Close()
+    Catch ex As Exception
+      MsgBox("Banco de dados com problemas. -LocalizarES-" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
+      Exit Sub
+    Finally
+      myConexaoF.Close()
+    End Try
+
+    If objIdSaldo Is Nothing Then
+      saldoFound = 1
+      diaFound = String.Empty
+      MsgBox("Nada mais encontrado." & vbNewLine & "A próxima busca começa do início do livro.", MsgBoxStyle.Information, strTitulo)
+      Exit Sub
+    End If
+    saldoFound = Convert.ToDecimal(objIdSaldo)
+    diaFound = Convert.ToString(dteDia)
+
+    mesSelecionado = dteDia.Month
+    formLoading = True
+    cmbMes.SelectedIndex = mesSelecionado
+    formLoading = False
+    MostrarMesGridLivro(mesSelecionado, anoSelecionado)
+    intIdLivro = Convert.ToInt64(objIdSaldo)
+    SelecionarLinhaGridLivro(intIdLivro)
+  End Sub
+
+  Private Sub mnuTutorial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTutorial.Click
+    Help.ShowHelp(Me, "garvaTix.chm")
+  End Sub
+
+  Private Sub mnuSuporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSuporte.Click
+    ' Where no browser takes the address (as under Mono), Process.Start throws and would end the program.
+    Try
+      System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+    Catch ex As Exception
+      MsgBox("Acesse: www.fornecedor.example/download.htm" & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Obter suporte...")
+    End Try
+  End Sub
+
+  Private Sub mnuLicenca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenca.Click
+    Dim strLicenca As String = "Licenciado: " & strNomeEmpresa & vbNewLine
+    If serialValido Then
+      strLicenca &= "Licença registrada, válida até " & Format(diaExpira, "dd/MM/yyyy") & "."
+    Else
+      strLicenca &= "Versão de teste, sem serial válido." & vbNewLine & "Veja o menu Serial/Obter Serial."
+    End If
+    MsgBox(strLicenca, MsgBoxStyle.Information, "Licença de uso...")
+  End Sub
+
+  Private Sub mnuSobre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSobre.Click
+    MsgBox("GarvaTix - Livro Caixa" & vbNewLine & "Versão " & strVersao & vbNewLine & "Licenciado: " & strNomeEmpresa, MsgBoxStyle.Information, "Sobre...")
+  End Sub
 
 End Class

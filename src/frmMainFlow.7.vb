@@ -25,7 +25,7 @@ Partial Public Class frmMainFlow
         ' IdSaldo takes intIdLivro rather than a column of the row, so every row written gets the
         ' current intIdLivro whatever the row holds.
         objAdaptadorF.UpdateCommand.Parameters.Add("@IdSaldo", FbDbType.Numeric).Value = intIdLivro
-        objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 25, "HistoricoES")
+        objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 50, "HistoricoES")
         objAdaptadorF.UpdateCommand.Parameters.Add("@HistoricoComplementar", FbDbType.VarChar, 255, "historicoComplementar")
         Dim pUpdateVE As FbParameter = objAdaptadorF.UpdateCommand.Parameters.Add("@ValorES", FbDbType.Double)
         pUpdateVE.SourceColumn = "ValorES"
@@ -47,7 +47,7 @@ Partial Public Class frmMainFlow
         objAdaptadorF.InsertCommand = New FbCommand(SQL_InsertES, myConexaoF)
 
         objAdaptadorF.InsertCommand.Parameters.Add("@IdSaldo", FbDbType.Numeric).Value = intIdLivro
-        objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 25, "HistoricoES")
+        objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoES", FbDbType.VarChar, 50, "HistoricoES")
         objAdaptadorF.InsertCommand.Parameters.Add("@HistoricoComplementar", FbDbType.VarChar, 255, "historicocomplementar")
         Dim pVE As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@ValorES", FbDbType.Double)
         pVE.SourceColumn = "ValorES"
@@ -593,5 +593,55 @@ Partial Public Class frmMainFlow
         cliqueSair = True
         frmRelatorio.Dispose()
         Application.Exit()
+    End Sub
+
+    Private Sub mnuRede_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRede.Click
+        If versaoClient Then
+            frmRede_client.ShowDialog()
+        Else
+            frmRede.ShowDialog()
+        End If
+    End Sub
+
+    Private Sub mnuEndServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEndServer.Click
+        frmRede_client.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Connects to the server again and, when it answers, opens the books as frmM_Load does after
+    ''' its connection.
+    ''' </summary>
+    Private Sub mnuConectar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConectar.Click
+        Me.Cursor = Cursors.WaitCursor
+        Dim connectionPoint As Boolean = Conectar_ao_Servidor_BancoDeDados()
+        Me.Cursor = Cursors.Default
+        If Not connectionPoint Then Exit Sub
+
+        formLoading = True
+        arrLivroVersao = GetTablesLivro()
+        If arrLivroVersao.Count <= 0 Then
+            MsgBox(" Não foi localizado nenhum LivroCaixa válido. " & ControlChars.NewLine & _
+                    "Use o menu Cópia de Segurança/Restaurar Banco de Dados para recuperar sua base de dados." & _
+                    ControlChars.NewLine & "Ou reinstale o programa.", MsgBoxStyle.Critical, "Livro Caixa ausente...")
+            formLoading = False
+            Exit Sub
+        End If
+        UpdateMultiLivro()
+        mnuAbrirLivro.Enabled = arrLivroVersao.Count > 1
+        mnuLimparLivro.Enabled = True
+
+        Dim nAno As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
+        Dim dDay As Date = GetDiaLastDay(nAno, GetLivroYYYYMaisRecenteComSaldo())
+        anoSelecionado = nAno
+        If dDay.Date = #3/20/2000# Then
+            mesSelecionado = 1
+        Else
+            mesSelecionado = dDay.Month
+        End If
+
+        Preencher_dSetPessoa()
+        PreencherEmpresa()
+        MostrarMesGridLivro(mesSelecionado, anoSelecionado)
+        formLoading = False
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class frmPessoa
 
     ''' <summary>
     ''' Com apenasInsPessoa (picPessoaE/S) o cadastro só inclui: a lista e Excluir ficam desligados
-    ''' e o formulário fecha depois de gravar, deixando o nome incluído em txtNomePessoa.
+    ''' e o formulário fecha com OK depois de gravar.
     ''' </summary>
     Private Sub frmPessoa_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NovoPessoa()
@@ -128,7 +128,7 @@ Public Class frmPessoa
 
         ListarPessoa()
         If apenasInsPessoa = True Then
-            Me.Close()
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             NovoPessoa()
         End If

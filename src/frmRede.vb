@@ -32,7 +32,7 @@ Public Class frmRede
 
         ' If the lookup fails or finds no IPv4 address, the box stays empty.
         If ipComputador <> String.Empty Then
-            txtNome.Text = ipComputador & ":" & Application.StartupPath & "/FLIVRO.FDB"
+            txtNome.Text = ipComputador & ":" & Application.StartupPath & "/flivro.fdb"
         End If
 
     End Sub

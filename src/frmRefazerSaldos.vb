@@ -5,12 +5,12 @@ Public Class frmRefazerSaldos
     ''' que UpdateOrCreateSaldoAnterior grava, e refazerSaldos passa a True.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim objDia As Object
+        Dim dteDia As Date
         Dim strValor As String
 
+        ' The mask's "/" is the culture's date separator, as in the format below.
         txtDia.TextMaskFormat = MaskFormat.IncludePromptAndLiterals
-        objDia = txtDia.ValidateText()
-        If objDia Is Nothing Then
+        If Not Date.TryParseExact(txtDia.Text, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, dteDia) Then
             MsgBox("Data inválida." + vbCrLf + "Digite o dia do saldo anterior (dd/mm/aaaa).", MsgBoxStyle.Information, "Refazer Saldos...")
             txtDia.Focus()
             Exit Sub
@@ -24,7 +24,7 @@ Public Class frmRefazerSaldos
             Exit Sub
         End If
 
-        dteDiaAnterior = CDate(objDia)
+        dteDiaAnterior = dteDia
         decSaldoAnterior = CDec(strValor)
         refazerSaldos = True
         Me.Close()

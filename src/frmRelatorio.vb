@@ -46,6 +46,7 @@ Public Class frmRelatorio
         LimparRelatorio()
         If cmbMes.SelectedIndex < 0 Then Exit Sub
         Dim mes As Integer = cmbMes.SelectedIndex + 1
+        Dim saldoAnterior As Decimal
 
         If dSetRelatorio2.Tables.Count > 0 Then
             dSetRelatorio2.Tables.Clear()
@@ -81,19 +82,20 @@ Public Class frmRelatorio
             comandSQLF.Parameters.Add("@Mes", FbDbType.Integer).Value = mes
             objAdaptadorF.SelectCommand = comandSQLF
             objAdaptadorF.Fill(dSetRelatorio2, "Livro")
+
+            ' Balance before the month: the last day with a balance, or the book's opening balance.
+            sqlstringF = "SELECT COALESCE((SELECT FIRST 1 SaldoAtual FROM " & strSaldoVersao &
+                         " WHERE DiaSaldoAtual < @Dia AND SaldoAtual IS NOT NULL ORDER BY DiaSaldoAtual DESC)," &
+                         " (SELECT FIRST 1 SaldoAnterior FROM " & strSaldoAnteriorVersao & "), 0) FROM RDB$DATABASE"
+            comandSQLF = New FbCommand(sqlstringF, myConexaoF)
+            comandSQLF.Parameters.Add("@Dia", FbDbType.Date).Value = New Date(anoSelecionado, mes, 1)
+            saldoAnterior = Convert.ToDecimal(comandSQLF.ExecuteScalar())
         Catch ex As Exception
             MsgBox("Banco de dados com problemas." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
             Exit Sub
         Finally
             myConexaoF.Close()
         End Try
-
-        ' The balance before the month is the first day's balance without that day's entries.
-        Dim saldoAnterior As Decimal = 0
-        If dSetRelatorio2.Tables("Livro").Rows.Count > 0 Then
-            Dim rw As DataRow = dSetRelatorio2.Tables("Livro").Rows(0)
-            saldoAnterior = ValorDecimal(rw("SALDOATUAL")) - ValorDecimal(rw("ENTRADA")) + ValorDecimal(rw("SAIDA"))
-        End If
 
         MostrarRelatorio("Livro",
             New ReportDataSource() {New ReportDataSource("Livro", dSetRelatorio2.Tables("Livro"))},
@@ -103,11 +105,6 @@ Public Class frmRelatorio
                                    New ReportParameter("Ano", CStr(anoSelecionado)),
                                    New ReportParameter("SaldoAnterior", Format(saldoAnterior, "###,###,##0.00"))})
     End Sub
-
-    Private Function ValorDecimal(ByVal valor As Object) As Decimal
-        If IsDBNull(valor) Then Return 0
-        Return Convert.ToDecimal(valor)
-    End Function
 
     Private Function ParametrosRecibo() As ReportParameter()
         Return New ReportParameter() {New ReportParameter("Texto", arrRecibo(0)),
