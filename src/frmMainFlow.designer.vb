@@ -1538,7 +1538,7 @@ Partial Class frmMainFlow
         Me.dGridLivro.Name = "dGridLivro"
         Me.dGridLivro.ReadOnly = True
         Me.dGridLivro.RowHeadersVisible = False
-        Me.dGridLivro.RowTemplate.Height = 16
+        Me.dGridLivro.RowTemplate.Height = 20
         Me.dGridLivro.RowTemplate.ReadOnly = True
         Me.dGridLivro.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dGridLivro.Size = New System.Drawing.Size(551, 530)
