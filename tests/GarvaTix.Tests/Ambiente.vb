@@ -125,6 +125,10 @@ Public Module Ambiente
 
     ''' <summary>Fecha o programa e descarta as instancias padrao, para o proximo teste comecar do zero.</summary>
     Public Sub Encerrar()
+        ' Dialogos fechados e nao descartados sao finalizados agora, com o formulario dono ainda vivo:
+        ' no Mono, finalizados depois dele, lancam uma excecao na thread do finalizador.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Dim formularios = Global.GarvaTix.My.MyProject.Forms
         For Each prop As PropertyInfo In formularios.GetType().GetProperties()
             If GetType(Form).IsAssignableFrom(prop.PropertyType) Then
