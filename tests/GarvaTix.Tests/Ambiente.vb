@@ -125,16 +125,22 @@ Public Module Ambiente
 
     ''' <summary>Fecha o programa e descarta as instancias padrao, para o proximo teste comecar do zero.</summary>
     Public Sub Encerrar()
-        ' Dialogos fechados e nao descartados sao finalizados agora, com o formulario dono ainda vivo:
-        ' no Mono, finalizados depois dele, lancam uma excecao na thread do finalizador.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
+        ' Os dialogos fechados e nao descartados sao descartados antes do formulario dono: no Mono,
+        ' finalizados depois dele, lancam uma excecao na thread do finalizador.
+        For Each aberto As Form In Application.OpenForms.Cast(Of Form).ToList()
+            For Each dialogo As Form In aberto.OwnedForms
+                dialogo.Dispose()
+            Next
+        Next
         Dim formularios = Global.GarvaTix.My.MyProject.Forms
         For Each prop As PropertyInfo In formularios.GetType().GetProperties()
             If GetType(Form).IsAssignableFrom(prop.PropertyType) Then
                 Dim campo = formularios.GetType().GetField("m_" & prop.Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
                 Dim instancia = If(campo Is Nothing, Nothing, TryCast(campo.GetValue(formularios), Form))
                 If instancia IsNot Nothing AndAlso Not instancia.IsDisposed Then
+                    For Each dialogo As Form In instancia.OwnedForms
+                        dialogo.Dispose()
+                    Next
                     instancia.Close()
                     Esperar(50)
                     instancia.Dispose()
