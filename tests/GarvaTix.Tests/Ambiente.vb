@@ -20,6 +20,8 @@ Public Module Ambiente
     Private WithEvents relogio As Windows.Forms.Timer
     Private bancosLimpos As Boolean
     Private guardas As New List(Of FbConnection)
+    ''' <summary>Formularios de testes anteriores, so escondidos: no Mono, um dialogo finalizado depois do seu dono descartado lanca uma excecao na thread do finalizador.</summary>
+    Private vivos As New List(Of Form)
 
     ''' <summary>Um banco novo (flivro.sql com o livro de cada ano pedido; sem anos, 2026) e nenhum arquivo de configuracao, senha ou serial.</summary>
     Public Sub NovoBanco(ParamArray anos() As Integer)
@@ -141,15 +143,15 @@ Public Module Ambiente
                     For Each dialogo As Form In instancia.OwnedForms
                         dialogo.Dispose()
                     Next
-                    instancia.Close()
-                    Esperar(50)
-                    instancia.Dispose()
+                    instancia.Hide()
+                    vivos.Add(instancia)
                 End If
                 If campo IsNot Nothing Then campo.SetValue(formularios, Nothing)
             End If
         Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
+            f.Hide()
+            vivos.Add(f)
         Next
         FbConnection.ClearAllPools()
     End Sub
