@@ -1877,12 +1877,12 @@ Module ModuloLivro
 
     Public Sub Preencher_dSetPessoa()
         If dSetPessoa.Tables.Count > 0 Then dSetPessoa.Tables.Clear()
-        myConexaoF.ConnectionString = strConexaoF
 
         Dim strSelect As String = String.Empty
         strSelect = "SELECT * FROM Pessoa ORDER BY UPPER(NomePessoa)"
 
         Try
+            myConexaoF.ConnectionString = strConexaoF
             myConexaoF.Open()
             Dim dCmnd As New FbCommand(strSelect, myConexaoF)
             objAdaptadorF.SelectCommand = dCmnd
@@ -2781,6 +2781,7 @@ Module ModuloLivro
             'Desc: Displays frmSenhaCheck to check and validate a password for a user
             Dim frmSenha As New frmSenhaCheck
             frmSenha.ShowDialog()
+            frmSenha.Dispose()
 
             Dim intResultado, intTipoUsuario, numsubRow As Integer
             intResultado = Convert.ToInt32(arrSenha.GetValue(0))

@@ -588,8 +588,8 @@ Partial Public Class frmMainFlow
 	''' <summary>
 	''' Only builds the connection string and returns True when flivro.fdb exists in the startup
 	''' folder. No connection is opened here. ServerType=1 selects the Firebird embedded server.
-	''' Connection lifetime=0 keeps the pool from closing idle connections on a background thread,
-	''' which hangs the embedded engine under Mono.
+	''' Pooling=false: each Close detaches at once on the calling thread; a pooled connection detached
+	''' later on a pool thread hangs the embedded engine under Mono and the process never ends.
 	''' </summary>
 	Private Function DatabaseFirebird_Embedded() As Boolean
 		Dim strDirectoryFlivro As String = Application.StartupPath
@@ -597,7 +597,7 @@ Partial Public Class frmMainFlow
 		Dim myFileSecure As New FileInfo(strFileLivro)
 
 		If myFileSecure.Exists Then
-			strConexaoF = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=0;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=1;Database="
+			strConexaoF = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=false;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=1;Database="
 			strConexaoF = strConexaoF & Application.StartupPath & "/flivro.fdb"
 			myConexaoF.ConnectionString = strConexaoF
 			Return True

@@ -494,24 +494,30 @@ Partial Public Class frmMainFlow
     LocalizarES("(E.HistoricoES CONTAINING @Procura OR E.HistoricoComplementar CONTAINING @Procura)", FbDbType.VarChar, strTexto, "Localizar histórico...")
   End Sub
 
+  ' Posição do Localizar: o dia do último achado e a busca (condição e valor) que o achou.
+  Private diaLocalizado As String = String.Empty, strCondicaoLocalizada As String = String.Empty, valorLocalizado As Object
+
   ''' <summary>
-  ''' Finds, in day order, the first day after diaFound with an entry or exit that meets strCondicao,
-  ''' shows its month and selects it. diaFound and saldoFound (IdSaldo) keep the hit; when nothing
-  ''' more is found they are cleared, so the next search starts from the beginning of the book.
+  ''' Finds, in day order, the first day after diaLocalizado with an entry or exit that meets
+  ''' strCondicao, shows its month and selects it. The same search goes on to the next hit; another
+  ''' condition or value, or nothing more found, starts again from the beginning of the book.
   ''' </summary>
   Private Sub LocalizarES(ByVal strCondicao As String, ByVal tipoProcura As FbDbType, ByVal valorProcura As Object, ByVal strTitulo As String)
     Dim objIdSaldo As Object = Nothing
     Dim dteDia As Date
     salvarES = SalvarESeditada()
     If salvarES Then Exit Sub
+    If strCondicao <> strCondicaoLocalizada OrElse Not valorProcura.Equals(valorLocalizado) Then diaLocalizado = String.Empty
+    strCondicaoLocalizada = strCondicao
+    valorLocalizado = valorProcura
 
     Dim strSQL As String = "SELECT FIRST 1 S.IdSaldo, S.DiaSaldoAtual FROM " & strSaldoVersao & " AS S INNER JOIN "
     strSQL &= strEntradaSaidaVersao & " AS E ON S.IdSaldo = E.IdSaldo WHERE " & strCondicao
-    If diaFound <> String.Empty Then strSQL &= " AND S.DiaSaldoAtual > @Dia"
+    If diaLocalizado <> String.Empty Then strSQL &= " AND S.DiaSaldoAtual > @Dia"
     strSQL &= " ORDER BY S.DiaSaldoAtual"
     Dim cmdLocalizar As New FbCommand(strSQL, myConexaoF)
     cmdLocalizar.Parameters.Add("@Procura", tipoProcura).Value = valorProcura
-    If diaFound <> String.Empty Then cmdLocalizar.Parameters.Add("@Dia", FbDbType.Date).Value = CDate(diaFound)
+    If diaLocalizado <> String.Empty Then cmdLocalizar.Parameters.Add("@Dia", FbDbType.Date).Value = CDate(diaLocalizado)
     Try
       myConexaoF.Open()
       Dim rdrLocalizar As FbDataReader = cmdLocalizar.ExecuteReader()
@@ -528,13 +534,11 @@ Partial Public Class frmMainFlow
     End Try
 
     If objIdSaldo Is Nothing Then
-      saldoFound = 1
-      diaFound = String.Empty
+      diaLocalizado = String.Empty
       MsgBox("Nada mais encontrado." & vbNewLine & "A próxima busca começa do início do livro.", MsgBoxStyle.Information, strTitulo)
       Exit Sub
     End If
-    saldoFound = Convert.ToDecimal(objIdSaldo)
-    diaFound = Convert.ToString(dteDia)
+    diaLocalizado = Convert.ToString(dteDia)
 
     mesSelecionado = dteDia.Month
     formLoading = True

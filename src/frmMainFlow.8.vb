@@ -581,13 +581,17 @@ Partial Public Class frmMainFlow
         If strSenhaAtual <> String.Empty And strSenhaAtual <> strSenhaMaster Then
             Dim frmSenha As New frmSenhaCheck
             frmSenha.ShowDialog()
+            frmSenha.Dispose()
             If Convert.ToInt32(arrSenha.GetValue(1)) <> 1 Then Exit Sub
         End If
 
-        Dim frmNova As New frmSenhaNova
-        If frmNova.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim strNovaSenha As String = frmNova.txtSenha.Text
-        If strNovaSenha <> frmNova.txtConfirmar.Text Then
+        Dim strNovaSenha, strConfirmar As String
+        Using frmNova As New frmSenhaNova
+            If frmNova.ShowDialog() <> DialogResult.OK Then Exit Sub
+            strNovaSenha = frmNova.txtSenha.Text
+            strConfirmar = frmNova.txtConfirmar.Text
+        End Using
+        If strNovaSenha <> strConfirmar Then
             MsgBox("As senhas digitadas não conferem.", MsgBoxStyle.Information, "Senha inválida...")
             Exit Sub
         End If
@@ -625,8 +629,6 @@ Partial Public Class frmMainFlow
         Try
             System.IO.Directory.CreateDirectory(pathBackup)
             strArquivo = pathBackup & "/" & CriarNomeBackup("flivro.fdb") & ".FDB"
-            ' The connection string turns pooling on: the pooled connection is released first.
-            FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
             System.IO.File.Copy(Application.StartupPath & "/flivro.fdb", strArquivo)
         Catch ex As Exception
             MsgBox("ATENÇÃO: Operação NÃO realizada!!" + vbCrLf + "O sistema retornou: -CopiarBD- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
@@ -652,7 +654,6 @@ Partial Public Class frmMainFlow
         If retorno = MsgBoxResult.Cancel Then Exit Sub
 
         Try
-            FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
             System.IO.File.Copy(dlgBackup.FileName, Application.StartupPath & "/flivro.fdb", True)
         Catch ex As Exception
             MsgBox("ATENÇÃO: Operação NÃO realizada!!" + vbCrLf + "O sistema retornou: -RestaurarBD- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")

@@ -519,6 +519,7 @@ Partial Public Class frmMainFlow
         Else
             Dim frmSenha As New frmSenhaCheck
             frmSenha.ShowDialog()
+            frmSenha.Dispose()
             Dim Ok As Integer
             Dim ano As Integer
             Dim mes As Integer

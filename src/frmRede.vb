@@ -38,7 +38,11 @@ Public Class frmRede
     End Sub
 
     Private Sub linkFirebird25_Click(sender As Object, e As EventArgs) Handles linkFirebird25.Click
-        Process.Start("http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe")
+        Try
+            Process.Start("http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe")
+        Catch ex As Exception
+            MsgBox("Acesse: http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe" & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Firebird...")
+        End Try
     End Sub
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click

@@ -11,7 +11,11 @@ Public Class frmRede_client
     End Sub
 
     Private Sub linkFirebird25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Process.Start("http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe")
+        Try
+            Process.Start("http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe")
+        Catch ex As Exception
+            MsgBox("Acesse: http://www.downloads.example/download/Firebird-2.5.2.26540_0_Win32.exe" & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Firebird...")
+        End Try
     End Sub
 
     Private Sub btnAjuda_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAjuda.Click

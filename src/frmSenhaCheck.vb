@@ -29,9 +29,4 @@ Public Class frmSenhaCheck
         Me.Close()
     End Sub
 
-    Private Sub frmSenhaCheck_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        'Desc: quem abre este dialogo nao o descarta; sem dono, o finalizador do Mono nao mexe no formulario principal
-        Me.Owner = Nothing
-    End Sub
-
 End Class

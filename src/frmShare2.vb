@@ -5,7 +5,11 @@ Public Class frmShare2
     End Sub
 
     Private Sub LinkLabel1_Click(sender As System.Object, e As System.EventArgs) Handles LinkLabel1.Click
-        System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+        Try
+            System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+        Catch ex As Exception
+            MsgBox("Acesse: www.fornecedor.example/download.htm" & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Obter serial...")
+        End Try
     End Sub
 
     Private Sub frmShare2_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

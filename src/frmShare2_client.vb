@@ -14,6 +14,10 @@ Public Class frmShare2_client
     ''' LinkClicked fires only for clicks on the link text, not anywhere on the label.
     ''' </summary>
     Private Sub LinkLabelNova_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelNova.LinkClicked
-        System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+        Try
+            System.Diagnostics.Process.Start("www.fornecedor.example/download.htm")
+        Catch ex As Exception
+            MsgBox("Acesse: www.fornecedor.example/download.htm" & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Obter serial...")
+        End Try
     End Sub
 End Class

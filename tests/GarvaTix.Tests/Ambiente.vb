@@ -19,7 +19,6 @@ Public Module Ambiente
     Private emAndamento As New HashSet(Of Form)
     Private WithEvents relogio As Windows.Forms.Timer
     Private bancosLimpos As Boolean
-    Private guardas As New List(Of FbConnection)
     ''' <summary>Formularios de testes anteriores, so escondidos: no Mono, um dialogo finalizado depois do seu dono descartado lanca uma excecao na thread do finalizador.</summary>
     Private vivos As New List(Of Form)
 
@@ -29,9 +28,8 @@ Public Module Ambiente
         Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-BR")
         FbConnection.ClearAllPools()
-        ' Cada teste tem seu banco em usados/, e flivro.fdb e uma ligacao para ele: o Firebird
-        ' embutido guarda cada banco aberto pelo caminho, e um banco fica aberto ate o fim do
-        ' processo (veja guarda abaixo).
+        ' Cada teste tem seu banco em usados/, e flivro.fdb e uma ligacao para ele: um banco que
+        ' uma conexao de um teste anterior ainda tenha aberto nao e sobrescrito.
         Dim usados As String = Path.Combine(Pasta, "usados")
         If Not bancosLimpos AndAlso Directory.Exists(usados) Then Directory.Delete(usados, True)
         bancosLimpos = True
@@ -46,11 +44,6 @@ Public Module Ambiente
         Dim banco As String = Path.Combine(usados, Guid.NewGuid().ToString() & ".fdb")
         File.Copy(modelo, banco)
         Process.Start("ln", "-s " & banco & " " & Path.Combine(Pasta, "flivro.fdb")).WaitForExit()
-        ' Uma conexao fica aberta ate o fim do processo: sob o Mono, o Firebird embutido trava ao
-        ' fechar o banco na ultima desconexao, e cada teste solta o pool com ClearAllPools.
-        Dim guarda As New FbConnection(Conexao)
-        guarda.Open()
-        guardas.Add(guarda)
         Mensagens.Clear()
         Dialogos.Clear()
         respostasMsg.Clear()

@@ -19,6 +19,18 @@ Public Class InicioTests
     End Sub
 
     <Fact>
+    Public Sub Link_do_dialogo_de_teste_sem_navegador_mostra_o_endereco()
+        NovoBanco()
+        AoAbrir("frmShare2", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(DirectCast(f, frmShare2).LinkLabel1, {EventArgs.Empty})
+                                                                 f.Close()
+                                                             End Sub)))
+        Dim frm = Iniciar()
+        Assert.Contains("Acesse: www.fornecedor.example/download.htm", Mensagens.Single())
+        Assert.Equal(31, frm.dGridLivro.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Config_le_Maximized_e_mantem_largura_padrao_quando_nao_numerica()
         NovoBanco()
         strConfigFile = "rfConfig_server.txt"

@@ -41,6 +41,21 @@ Public Class LocalizarTermosTests
     End Sub
 
     <Fact>
+    Public Sub Localizar_outra_busca_recomeca_do_inicio_do_livro()
+        NovoBanco()
+        Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (5, 'Venda', 777.77, 'T')")
+        Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (12, 'Conta de luz', 88.90, 'F')")
+        Dim frm = Iniciar()
+        ResponderInputBox("luz")
+        frm.mnuLocalizarHistorico.PerformClick()
+        Assert.Equal(11, frm.dGridLivro.SelectedRows(0).Index)
+        ResponderInputBox("777,77")
+        frm.mnuLocalizarValor.PerformClick()
+        Assert.Equal(4, frm.dGridLivro.SelectedRows(0).Index)
+        Assert.Empty(Mensagens)
+    End Sub
+
+    <Fact>
     Public Sub Localizar_historico_acha_saida_por_parte_do_texto()
         NovoBanco()
         Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (36, 'Aluguel', 800, 'F')")

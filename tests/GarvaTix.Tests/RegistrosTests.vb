@@ -28,15 +28,16 @@ Public Class RegistrosTests
         Assert.Equal({"Aluguel"}, frm.cmbHistoricoS.Items.Cast(Of String).ToArray())
 
         h.lstHistorico.SelectedIndex = 0
-        h.txtNomeHistorico.Text = "Aluguel da sala"
+        h.txtNomeHistorico.Text = "Aluguel do escritório"
         h.btnAlterar.PerformClick()
-        Assert.Equal({"Aluguel da sala"}, frm.cmbHistoricoS.Items.Cast(Of String).ToArray())
+        Assert.Equal({"Aluguel do escritório"}, frm.cmbHistoricoS.Items.Cast(Of String).ToArray())
         h.rdEntrada.Checked = True
         h.lstHistorico.SelectedIndex = 0
         ResponderMsg(DialogResult.Yes)
         h.btnExcluir.PerformClick()
         Assert.Empty(frm.cmbHistoricoE.Items)
-        Assert.Equal("F", Consultar("SELECT ESHistorico FROM Historico").Rows.Cast(Of DataRow).Single()(0))
+        ' O texto acentuado volta do banco como foi gravado (sem a localidade pt_BR.UTF-8, como "?").
+        Assert.Equal({"F", "Aluguel do escritório"}, Consultar("SELECT ESHistorico, NomeHistorico FROM Historico").Rows.Cast(Of DataRow).Single().ItemArray)
     End Sub
 
     <Fact>

@@ -49,8 +49,10 @@ Public Class SegurancaTests
         File.WriteAllText(Path.Combine(Pasta, "autor.dll"), Segredo1Hex & vbCrLf)
         Dim abertoAposErro As Boolean
         Dim liberadoAposErro As Integer = -1
+        Dim dialogoSenha As Form = Nothing
         ' Fora do tratamento do dialogo, para a mensagem "Senha inválida." poder ser respondida.
         AoAbrir("frmSenhaCheck", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                      dialogoSenha = f
                                                                       Digitar(f, "errada12")
                                                                       abertoAposErro = f.Visible
                                                                       liberadoAposErro = CInt(arrSenha(1))
@@ -61,17 +63,26 @@ Public Class SegurancaTests
         Assert.True(abertoAposErro)
         Assert.Equal(0, liberadoAposErro)
         Assert.Equal(31, frm.dGridLivro.Rows.Count)
+        ' Descartado ao fechar: finalizado depois do seu dono, derrubaria o processo sob o Mono.
+        Assert.True(dialogoSenha.IsDisposed)
     End Sub
 
     <Fact>
     Public Sub Senha_cancelada_inicia_sem_banco_e_sem_o_menu_Livro()
         NovoBanco()
         File.WriteAllText(Path.Combine(Pasta, "autor.dll"), Segredo1Hex & vbCrLf)
+        strConexaoF = Nothing ' como num processo novo: nenhum banco aberto antes
         Dim frm = Iniciar()
         Assert.Contains("frmSenhaCheck", Dialogos)
         Assert.Equal({0, 0, 0}, arrSenha)
         Assert.False(frm.mnuLivro.Enabled)
         Assert.Equal(0, frm.dGridLivro.Rows.Count)
+
+        ' Cadastrar segue ligado sem banco: o cadastro abre e avisa do erro do banco.
+        frm.mnuCliente.PerformClick()
+        frm.mnuEmpresa.PerformClick()
+        Assert.Equal({"frmPessoa", "frmEmpresa"}, Dialogos.Skip(1))
+        Assert.Contains(Mensagens, Function(m) m.StartsWith("Banco de dados apresentando erro parcial"))
     End Sub
 
     <Fact>
@@ -139,13 +150,9 @@ Public Class SegurancaTests
             Assert.Equal(0, filho.ExitCode)
         End Using
 
-        ' Como a guarda de NovoBanco: o banco restaurado fica aberto ate o fim do processo.
-        guardaRestaurado = New FbConnection(Conexao)
-        guardaRestaurado.Open()
         frm = Iniciar()
         Assert.Equal(150D, CDec(frm.dGridLivro.Rows(9).Cells("Entrada").Value))
     End Sub
-    Private Shared guardaRestaurado As FbConnection
 
     ''' <summary>Na caixa de abrir arquivo: o caminho no nome do arquivo e Abrir.</summary>
     Private Shared Sub EscolherArquivo(f As Form, caminho As String)
