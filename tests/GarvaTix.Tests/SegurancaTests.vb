@@ -117,8 +117,8 @@ Public Class SegurancaTests
 
     ''' <summary>
     ''' A restauracao termina com End, que encerra o processo: ela roda num processo filho (este
-    ''' mesmo teste, com GARVATIX_RESTAURAR), iniciado sem flivro.fdb, porque o Firebird embutido
-    ''' prende o banco do teste a este processo. O novo inicio aqui mostra a entrada da copia.
+    ''' mesmo teste, com GARVATIX_RESTAURAR), iniciado sem flivro.fdb, como quando o inicio nao acha o
+    ''' banco. O novo inicio aqui mostra a entrada da copia.
     ''' </summary>
     <Fact>
     Public Sub Backup_duas_copias_e_restauracao_sem_banco_traz_a_entrada()
