@@ -96,7 +96,10 @@ Partial Public Class frmMainFlow
                 ' The entries are deleted first, then every balance is recalculated and written
                 ' back, and only then is the grid redrawn from the new values.
                 ExcluirES_from_EntradaSaida(intIdLivro)
-                RecalcularTodosSaldos()
+                If RecalcularTodosSaldos() = False Then
+                    Cursor = Cursors.Default
+                    Exit Sub
+                End If
 
                 Cursor = Cursors.WaitCursor
                 UpdateSaldo_com_dSetSaldo()
@@ -294,12 +297,14 @@ Partial Public Class frmMainFlow
         ' confirmed.
         conectou = UpdateOrCreateSaldoAnterior(dteDiaAnterior, decSaldoAnterior)
         If conectou = False Then
+            Cursor = Cursors.Default
             Exit Sub
         End If
 
         Cursor = Cursors.WaitCursor
         ok = RecalcularTodosSaldos()
         If ok = False Then
+            Cursor = Cursors.Default
             Exit Sub
         End If
 

@@ -40,9 +40,9 @@ Partial Public Class frmMainFlow
 
         intQtdeES = ModuloLivro.dSetES.Tables.Item(0).Rows.Count
         ' Column 1 of the last movement row is taken as the highest book id with movements, so
-        ' dSetES must be ordered by that column. With no movement rows the index is -1 and the
-        ' read throws.
-        intIdUltimoDiaLancFeito = CInt(ModuloLivro.dSetES.Tables.Item(0).Rows(intQtdeES - 1).Item(1))
+        ' dSetES must be ordered by that column. With no movement rows it stays 0 and every book
+        ' is cleared below.
+        If intQtdeES > 0 Then intIdUltimoDiaLancFeito = CInt(ModuloLivro.dSetES.Tables.Item(0).Rows(intQtdeES - 1).Item(1))
 
         ' Ano do primeiro livro e ano anterior a ele, para ler o saldo anterior
         dteSaldoAno = CDate(ModuloLivro.dSetLivro.Tables.Item(0).Rows.Item(0).Item(1))
@@ -256,6 +256,7 @@ Partial Public Class frmMainFlow
             strDiaAnterior = "31/12/" & Format(intAnoLivroMaisRecente, "00##")
             dteDiaAnterior = CDate(strDiaAnterior)
             UpdateSaldoAnteriorAtual(ModuloLivro.dteDiaAnterior, ModuloLivro.decSaldoAnterior, dteDiaAnterior, 1)
+            Return True
         End If
     End Function
 
@@ -432,6 +433,7 @@ Partial Public Class frmMainFlow
         Next
         UpdateLivro_com_dSetLivro()
 
+        Return True
     End Function
 
 

@@ -278,9 +278,9 @@ Partial Public Class frmMainFlow
             dSetCommand.Parameters.Add("parEntrada", OleDbType.Double).Value = System.DBNull.Value
             dSetCommand.Parameters.Add("parSaida", OleDbType.Double).Value = System.DBNull.Value
             dSetCommand.Parameters.Add("parSaldo", OleDbType.Double).Value = System.DBNull.Value
-            decSaldo = 1
+            decSaldo = decSaldoAnterior
         Else
-            dSetCommand.Parameters.Add("parHistorico", OleDbType.Char, 1).Value = Trim(txtHistoricoLivro.Text)
+            dSetCommand.Parameters.Add("parHistorico", OleDbType.Char, 25).Value = Trim(txtHistoricoLivro.Text)
             If decEntrada = 0 Then
                 dSetCommand.Parameters.Add("parEntrada", OleDbType.Double).Value = System.DBNull.Value
             Else
@@ -336,7 +336,11 @@ Partial Public Class frmMainFlow
             myDate = CType(dSetLivro.Tables(0).Rows(rowIndex)(1), Date)
             If myDate = diaLastSaldo Then
                 rowindexCurrent = rowIndex
-                decSaldoAnterior = CType(dSetLivro.Tables(0).Rows(rowIndex)(5), Decimal)
+                If dSetLivro.Tables(0).Rows(rowIndex)(5) Is System.DBNull.Value Then
+                    decSaldoAnterior = 0
+                Else
+                    decSaldoAnterior = CType(dSetLivro.Tables(0).Rows(rowIndex)(5), Decimal)
+                End If
                 Exit For
             End If
         Next
@@ -444,7 +448,11 @@ Partial Public Class frmMainFlow
                 If myDate = diaLastSaldo Then
                     ' diaLastSaldo must not be the first row, since the previous row's balance is
                     ' the opening value.
-                    decSaldoAnterior = CType(dSetLivro.Tables(0).Rows(rowIndex - 1)(5), Decimal)
+                    If dSetLivro.Tables(0).Rows(rowIndex - 1)(5) Is System.DBNull.Value Then
+                        decSaldoAnterior = 0
+                    Else
+                        decSaldoAnterior = CType(dSetLivro.Tables(0).Rows(rowIndex - 1)(5), Decimal)
+                    End If
                     If dblEntrada = 0 Then
                         dSetLivro.Tables(0).Rows(rowIndex)(3) = System.DBNull.Value
                     Else

@@ -243,8 +243,8 @@ Partial Public Class frmMainFlow
     End Sub
 
     ''' <summary>
-    ''' The grid cell is updated only when the UPDATE raised no exception. On failure the method
-    ''' returns silently.
+    ''' The grid cell is updated only when the UPDATE raised no exception. On failure the user is
+    ''' told and the method returns.
     ''' </summary>
     Private Sub UpdateHistoricoDoLivro(ByVal IdLivroHist As Long, ByVal IndexGridLivro As Integer)
         Dim strHistoricoLivro As String = Trim(txtHistoricoLivro.Text)
@@ -267,6 +267,7 @@ Partial Public Class frmMainFlow
 
             End If
         Catch ex As Exception
+            MsgBox("Histórico do livro NÃO foi gravado." & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
             Return
         Finally
             myConexaoF.Close()
@@ -323,10 +324,10 @@ Partial Public Class frmMainFlow
             Dim qntRegDeletadosTableSaldoAnterior As Integer
             Try
                 myConexao.Open()
-                ' A failed delete is swallowed and the insert still runs.
                 qntRegDeletadosTableSaldoAnterior = comDelTableSaldoAnterior.ExecuteNonQuery()
             Catch ex As Exception
-
+                MsgBox("Não é possível excluir o saldo anterior. Acesso negado ao banco de dados." & vbNewLine & ex.Message, MsgBoxStyle.Information, "Erro no banco de dados...")
+                Return False
             Finally
                 myConexao.Close()
             End Try
@@ -359,10 +360,10 @@ Partial Public Class frmMainFlow
 
         Dim ParDateSaldoAnterior As New OleDb.OleDbParameter("parDiaSaldoAnterior", OleDbType.Date)
         comInsertTableSaldoAnterior.Parameters.Add(ParDateSaldoAnterior)
-        ParDateSaldoAnterior.Value = dteDiaAnterior
+        ParDateSaldoAnterior.Value = dia
 
         ' A balance of exactly 1 is stored as NULL rather than as the number.
-        If decSaldoAnterior = 1D Then
+        If saldo = 1D Then
             Dim ParValueSaldoAnterior As New OleDb.OleDbParameter("parSaldoAnterior", OleDbType.Currency)
             ' este valor é inserido porque  considerando previamente zero ele serve para ser mudado através 
             ' do programa em passo adiante.
@@ -371,7 +372,7 @@ Partial Public Class frmMainFlow
         Else
             Dim ParValueSaldoAnterior As New OleDb.OleDbParameter("parSaldoAnterior", OleDbType.Currency)
             comInsertTableSaldoAnterior.Parameters.Add(ParValueSaldoAnterior)
-            ParValueSaldoAnterior.Value = decSaldoAnterior
+            ParValueSaldoAnterior.Value = saldo
         End If
         '   SaldoAtual evolui no tempo do Dia 1 até Dia 28 - 30 - 31 ele é na realidade current. Ele vira Saldo Anterior.
         Dim intRowsInsertedSaldoAnterior As Integer = 0

@@ -44,14 +44,14 @@ Partial Public Class frmMainFlow
             myCmd.Parameters.Add("parSaldoAtual", OleDbType.Double).Value = SaldoAtual
         End If
 
-        ' Any failure is swallowed with no message, and the row count is not acted on. The caller
-        ' cannot tell whether the update happened.
+        ' A failure is shown to the user; the row count is not acted on.
         Try
             myConexao.Open()
             intRowsAff = myCmd.ExecuteNonQuery()
             If intRowsAff <= 0 Then
             End If
         Catch ex As Exception
+            MsgBox("ERRO - Saldos NÃO foram atualizados." & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
             Exit Sub
         Finally
             myConexao.Close()
@@ -160,7 +160,8 @@ Partial Public Class frmMainFlow
 
     ''' <summary>
     ''' Removes the Saldo record for the year, if it exists, before inserting a new one, so there is
-    ''' at most one row per year. If the insert fails after the delete, the year has no Saldo row.
+    ''' at most one row per year. If the insert fails after the delete, the year has no Saldo row
+    ''' and the user is told.
     ''' </summary>
     Private Sub InsertSaldo_tableSaldo(ByVal diaI As Date, ByVal SaldoI As Decimal)
         'deleta o registro de saldo do ano, se existir, antes de inserir um novo
@@ -182,6 +183,7 @@ Partial Public Class frmMainFlow
             If intRowsAff <> 1 Then
             End If
         Catch ex As Exception
+            MsgBox("ERRO - Saldo do ano NÃO foi gravado." & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
             Exit Sub
         Finally
             myConexao.Close()
