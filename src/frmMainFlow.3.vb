@@ -133,6 +133,7 @@ Partial Public Class frmMainFlow
 			Else
 				Dim connectionPoint As Boolean = DatabaseFirebird_Embedded()
 				If Not connectionPoint Then
+					formLoading = False
 					Exit Sub
 				End If
 			End If

@@ -704,7 +704,8 @@ Partial Public Class frmMainFlow
             objAdaptadorF.Fill(dSetSaldo, "saldo")
 
         Catch ex As Exception
-
+            MsgBox("Erro ao acessar o banco de dados. Ano não foi incluído." & vbCrLf & ex.Message, MsgBoxStyle.Information, "Erro ao incluir ano...")
+            Exit Sub
         Finally
             myConexaoF.Close()
 
@@ -803,8 +804,8 @@ Partial Public Class frmMainFlow
 
 Sair:
 
-        ' On any creation failure, all three table names are dropped, so no partial year is left.
-        ' The method then returns False.
+        ' On any creation failure, or when the new Saldo table cannot be read, all three table
+        ' names are dropped, so no partial year is left. The method then returns False.
         If Not criouTabela Then
 
             Dim strTableEnt As String = "EntradaSaida" & anoAincluir
@@ -858,7 +859,8 @@ Sair:
             objAdaptadorF.Fill(dSetSaldo, "saldo")
 
         Catch ex As Exception
-
+            criouTabela = False
+            GoTo Sair
         Finally
             myConexaoF.Close()
 

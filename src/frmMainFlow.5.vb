@@ -153,7 +153,7 @@ Partial Public Class frmMainFlow
 
         Dim objParSaldoAtual As OleDbParameter
         objParSaldoAtual = objAdaptador.InsertCommand.Parameters.Add("parSaldoAtual", OleDbType.Double)
-        objParSaldoAtual.SourceColumn = "Entrada"
+        objParSaldoAtual.SourceColumn = "SaldoAtual"
 
         Dim objParHistorico As OleDbParameter
         objParHistorico = objAdaptador.InsertCommand.Parameters.Add("parHistorico", OleDbType.VarChar, 25, "Historico")

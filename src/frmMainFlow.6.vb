@@ -26,9 +26,6 @@ Partial Public Class frmMainFlow
     Dim anoMovimentoAtivo As Integer
     anoMovimentoAtivo = Convert.ToInt32(vRetorno.GetValue(2))
     Dim dataAtivaMovimento As String
-    ' Date.Parse reads this text with the current culture, so the day/month/year order only
-    ' matches cultures that put the day first. Under a month-first culture, 3/4/2020 would be read
-    ' as March 4.
     dataAtivaMovimento = DiaMovimentoAtivo & "/" & mesMovimentoAtivo & "/" & anoMovimentoAtivo
 
     Dim vDiaLivroInicial, vMesLivroInicial, vanoLivroInicial As Integer
@@ -44,13 +41,13 @@ Partial Public Class frmMainFlow
     If (DiaMovimentoAtivo = 0) Or (mesMovimentoAtivo = 0) Or (anoMovimentoAtivo = 0) Then
       mydataAtivaMovimento = Now
     Else
-      mydataAtivaMovimento = Date.Parse(dataAtivaMovimento)
+      mydataAtivaMovimento = New Date(anoMovimentoAtivo, mesMovimentoAtivo, DiaMovimentoAtivo)
     End If
     Dim mydataDiaInicial As DateTime
     If (vDiaLivroInicial = 0) Or (vMesLivroInicial = 0) Or (vanoLivroInicial = 0) Then
       mydataDiaInicial = Now
     Else
-      mydataDiaInicial = Date.Parse(DiaMovimentoInicial)
+      mydataDiaInicial = New Date(vanoLivroInicial, vMesLivroInicial, vDiaLivroInicial)
 
     End If
 
@@ -149,10 +146,18 @@ Partial Public Class frmMainFlow
     DiaMovimentoInicial = vDiaLivroInicial & "/" & vMesLivroInicial & "/" & vanoLivroInicial
 
     Dim mydataAtivaMovimento As DateTime
-    ' Nothing checks for zero here, so a 0 day, month or year makes Date.Parse throw.
-    mydataAtivaMovimento = Date.Parse(dataAtivaMovimento)
+    ' A zero in any part means there is no date, and Now is used instead, as in OLDUpdateTodosSaldos.
+    If (DiaMovimentoAtivo = 0) Or (mesMovimentoAtivo = 0) Or (anoMovimentoAtivo = 0) Then
+      mydataAtivaMovimento = Now
+    Else
+      mydataAtivaMovimento = New Date(anoMovimentoAtivo, mesMovimentoAtivo, DiaMovimentoAtivo)
+    End If
     Dim mydataDiaInicial As DateTime
-    mydataDiaInicial = Date.Parse(DiaMovimentoInicial)
+    If (vDiaLivroInicial = 0) Or (vMesLivroInicial = 0) Or (vanoLivroInicial = 0) Then
+      mydataDiaInicial = Now
+    Else
+      mydataDiaInicial = New Date(vanoLivroInicial, vMesLivroInicial, vDiaLivroInicial)
+    End If
 
     Dim TotalLinhas As Integer
     TotalLinhas = dSetLivro.Tables(0).Rows.Count()
@@ -177,8 +182,11 @@ Partial Public Class frmMainFlow
     Dim mLinha As Integer
     Dim dblENTRADA, dblSAIDA, dblSALDOANT, dblSaldo As Double
     Dim myDia1 As DateTime
-    ' The running sum restarts at zero even when the first row is not row 0.
+    ' The running sum starts from the balance of the row before the first one recalculated.
     dblSALDOANT = 0
+    If mLinhaInicial > 0 AndAlso Not DBNull.Value.Equals(dSetLivro.Tables(0).Rows(mLinhaInicial - 1).Item(5)) Then
+      dblSALDOANT = Convert.ToDouble(dSetLivro.Tables(0).Rows(mLinhaInicial - 1).Item(5))
+    End If
     For mLinha = mLinhaInicial To TotalLinhas - 1
       If DBNull.Value.Equals(dSetLivro.Tables(0).Rows(mLinha).Item(3)) Then
         dblENTRADA = 0
@@ -229,7 +237,6 @@ Partial Public Class frmMainFlow
 
     'Update Livro
     Try
-      ' Any error while reloading is ignored. Finally still closes the connection.
       myConexao.Open()
       Dim strSelect As String = String.Empty
       strSelect = "SELECT * FROM Livro ORDER BY Dia"
@@ -239,6 +246,7 @@ Partial Public Class frmMainFlow
       objAdaptador.Fill(dSetLivro, "livro")
 
     Catch ex As Exception
+      MsgBox("Banco de dados com problemas." & vbCrLf & "O sistema retornou-UpdateTodosSaldos-:" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
     Finally
       myConexao.Close()
     End Try

@@ -69,9 +69,9 @@ Partial Public Class frmMainFlow
                     End If
                 End If
             End If
-            ' From the second pass on, the name is the prior year's table, so ix differs from yyyy
-            ' and columns 4 and 3 are read.
-            nomeTableS = "Saldo" & Convert.ToString(yyyy - 1)   'Ano abaixo...
+            ' From the second pass on, the name is the table of one year earlier each pass, so ix
+            ' differs from yyyy and columns 4 and 3 are read.
+            nomeTableS = "Saldo" & Convert.ToString(yyyy - (intQtdTables - i))   'Ano abaixo...
         Next
         Return True
     End Function
@@ -102,6 +102,7 @@ Partial Public Class frmMainFlow
     End Sub
     ''' <summary>
     ''' Expects dSetLivro.Tables(0) to be loaded already. dia is parsed with the current culture.
+    ''' The day and balance found are left in diaFound and saldoFound.
     ''' </summary>
     Public Function GetUltimoSaldoAnterior(ByVal dia As String) As Boolean
         'Localiza último saldo do dia anterior anterior.
@@ -171,7 +172,9 @@ Partial Public Class frmMainFlow
             End If
         Else
         End If
-
+        saldoFound = saldoRecebidoAnterior
+        diaFound = diaRecebimentoSaldoAnterior
+        Return True
     End Function
     ''' <summary>
     ''' Sets dteDiaAnterior and decSaldoAnterior for dia. If no stored day is found it uses 31/12 of
@@ -209,8 +212,8 @@ Partial Public Class frmMainFlow
             decSaldoAnterior = Convert.ToDecimal(dSetLastDay.Tables(0).Rows(0)(2))
             Return True
         ElseIf dtp <= dateTemp Then
-            'Se for primeiro de janeiro, vamos buscar o saldo no dSetSaldoAnterior do que veio da tabela 'Saldo' de cada book do banco de dados.
-            If dtp.Day = 1 And dtp.Month = 1 Then
+            'Se for primeiro de janeiro ou o primeiro dia do livro, vamos buscar o saldo no dSetSaldoAnterior do que veio da tabela 'Saldo' de cada book do banco de dados.
+            If (dtp.Day = 1 And dtp.Month = 1) Or dtp = Convert.ToDateTime(dSetLivro.Tables(0).Rows(0)(1)) Then
                 dteDiaAnterior = Convert.ToDateTime(dSetSaldoAnterior.Tables(0).Rows(0)(1))
                 decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0)(2))
                 Return True
@@ -262,8 +265,8 @@ Partial Public Class frmMainFlow
             decSaldoAnterior = Convert.ToDecimal(dSetLastDay.Tables(0).Rows(0)(2))
             Return True
         ElseIf dtp <= dateTemp Then
-            'Se for primeiro de janeiro, vamos buscar o saldo no dSetSaldoAnterior do que veio da tabela 'Saldo' de cada book do banco de dados.
-            If dtp.Day = 1 And dtp.Month = 1 Then
+            'Se for primeiro de janeiro ou o primeiro dia do livro, vamos buscar o saldo no dSetSaldoAnterior do que veio da tabela 'Saldo' de cada book do banco de dados.
+            If (dtp.Day = 1 And dtp.Month = 1) Or dtp = Convert.ToDateTime(dSetLivro.Tables(0).Rows(0)(1)) Then
                 dteDiaAnterior = Convert.ToDateTime(dSetSaldoAnterior.Tables(0).Rows(0)(1))
                 decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0)(2))
                 Return True
@@ -535,6 +538,7 @@ Partial Public Class frmMainFlow
             Else
             End If
         Catch ex As Exception
+            MsgBox("ERRO - Saldo anterior NÃO foi atualizado." & vbNewLine & "O sistema retornou: -UpdateSaldoAnterior- " & ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
         Finally
             myConexao.Close()
             ' The cursor is reset even when the update fails.
@@ -542,10 +546,10 @@ Partial Public Class frmMainFlow
         End Try
     End Sub
     Private Sub UpdateSaldoAtual(ByVal DiaAtual As Date, ByVal SaldoAtual As Decimal)
-        ' There is no WHERE clause, so every row of the table gets this day and balance.
+        ' Only the row of DiaAtual gets the balance.
         Dim comandoSQL As String = "UPDATE "
         comandoSQL += strSaldoVersao
-        comandoSQL += " SET  DiaSaldoAtual=parDiaSaldoAtual, SaldoAtual=parSaldoAtual"
+        comandoSQL += " SET  DiaSaldoAtual=parDiaSaldoAtual, SaldoAtual=parSaldoAtual WHERE DiaSaldoAtual=parDia"
 
         Dim cmdW2 As New OleDbCommand(comandoSQL, myConexao)  'Objeto Update Command para o adaptador
 
@@ -557,6 +561,7 @@ Partial Public Class frmMainFlow
         Else
             cmdW2.Parameters.Add("parSaldoAtual", OleDbType.Double).Value = SaldoAtual
         End If
+        cmdW2.Parameters.Add("parDia", OleDbType.Date).Value = DiaAtual
 
         Try
             myConexao.Open()          'queremos gravar no ACCESS
@@ -566,6 +571,7 @@ Partial Public Class frmMainFlow
             Else
             End If
         Catch ex As Exception
+            MsgBox("ERRO - Saldo NÃO foi atualizado." & vbNewLine & "O sistema retornou: -UpdateSaldoAtual- " & ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
         Finally
             myConexao.Close()
             Cursor.Current = System.Windows.Forms.Cursors.Default 'Volta o cursor com o padrão
