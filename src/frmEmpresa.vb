@@ -1,6 +1,7 @@
 Option Compare Text
 Imports FirebirdSql.Data.FirebirdClient
 Public Class frmEmpresa
+    Private transOwner As FbTransaction
     Private Sub frmEmpresa_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtNomeEmpresa.Text = strNomeEmpresa
         txtEndEmpresa.Text = strEndEmpresa
@@ -61,17 +62,19 @@ Public Class frmEmpresa
     Private Sub InsertOwner()
         Try
             Dim sql As String = "INSERT INTO Owner (NomeOwner, EnderecoOwner, TelefoneOwner, CnpjOwner, CidadeOwner) VALUES (@NomeOwner, @EnderecoOwner, @TelefoneOwner, @CnpjOwner, @CidadeOwner)"
-            Dim cmd As New FbCommand(sql, myConexaoF)
+            Dim cmd As New FbCommand(sql, myConexaoF, transOwner)
             ' The name comes from the stored value, not the read-only text box.
             cmd.Parameters.Add("@NomeOwner", FbDbType.VarChar, 40).Value = strNomeEmpresa
             cmd.Parameters.Add("@EnderecoOwner", FbDbType.VarChar, 40).Value = strEndEmpresa
             cmd.Parameters.Add("@TelefoneOwner", FbDbType.VarChar, 40).Value = strTelEmpresa
             cmd.Parameters.Add("@CnpjOwner", FbDbType.VarChar, 18).Value = strCnpjEmpresa
             cmd.Parameters.Add("@CidadeOwner", FbDbType.VarChar, 40).Value = strCidadeEmpresa
-            myConexaoF.Open()
             Dim res2 As Integer = cmd.ExecuteNonQuery()
+            transOwner.Commit()
         Catch ex As Exception
+            ' Closing the connection below rolls back the delete, so the old owner record stays.
             MsgBox("ATENÇÃO: Operação NÃO realizada!!" + vbCrLf + "O sistema retornou: -InsertOwner- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
+            Exit Sub
         Finally
             myConexaoF.Close()
         End Try
@@ -80,17 +83,19 @@ Public Class frmEmpresa
     End Sub
     Private Function DeleteOwner() As Boolean
         ' Every row with a positive id is removed, keeping the table to the one owner record
-        ' inserted next.
+        ' inserted next. The delete is left uncommitted, with the connection open, for InsertOwner
+        ' to commit together with the insert.
         Dim strSQL = "DELETE  FROM Owner Where IdOwner>0"
         Dim cmd As New FbCommand(strSQL, myConexaoF)
         Try
             myConexaoF.Open()
+            transOwner = myConexaoF.BeginTransaction()
+            cmd.Transaction = transOwner
             Dim res As Integer = cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Não foi possível atualizar a empresa." + vbCrLf + "O sistema retornou: -DeleteOwner- " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
-            Return False
-        Finally
             myConexaoF.Close()
+            Return False
         End Try
         Return True
     End Function

@@ -107,6 +107,25 @@ Public Class RegistrosTests
     End Sub
 
     <Fact>
+    Public Sub Empresa_que_o_banco_recusa_fica_como_estava()
+        NovoBanco()
+        Executar("INSERT INTO Owner (NomeOwner, EnderecoOwner, TelefoneOwner) VALUES ('Loja', 'Rua das Flores, 10', '(11) 3333-4444')")
+        Dim frm = Iniciar()
+        ' O campo aceita 40 caracteres; a coluna TelefoneOwner, 20.
+        AoAbrir("frmEmpresa", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                  Dim emp = DirectCast(f, frmEmpresa)
+                                                                  emp.txtTelEmpresa.Text = "(11) 3333-4444 / (11) 98765-4321"
+                                                                  emp.btnSalvar.PerformClick()
+                                                                  emp.btnCancelar.PerformClick()
+                                                              End Sub)))
+        frm.mnuEmpresa.PerformClick()
+        Assert.Contains(Mensagens, Function(m) m.Contains("-InsertOwner-"))
+        Assert.DoesNotContain("Empresa cadastrada com sucesso!", Mensagens)
+        Dim owner = Consultar("SELECT EnderecoOwner, TelefoneOwner FROM Owner").Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"Rua das Flores, 10", "(11) 3333-4444"}, owner.ItemArray)
+    End Sub
+
+    <Fact>
     Public Sub Propriedades_mostra_totais_e_saldo()
         NovoBanco()
         Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (69, 'Venda', 150, 'T')")
