@@ -207,6 +207,8 @@ Public Class frmRazao
         Else
             ListarRazao()
         End If
+        ' A failed query has shown its error and left no table; the dialog stays open.
+        If dSetRelatorio.Tables.Count = 0 Then Exit Sub
 
         ' The dialog stays open when nothing matched, so the user can change the options and press
         ' OK again.

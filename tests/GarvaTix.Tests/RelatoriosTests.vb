@@ -74,6 +74,36 @@ Public Class RelatoriosTests
     End Sub
 
     <Fact>
+    Public Sub Razao_sem_o_banco_mostra_o_erro_e_fica_aberto()
+        NovoBanco()
+        Dim frm = Iniciar()
+        Dim erro As Exception = Nothing
+        Dim aberto As Boolean
+        AoAbrir("frmRelatorio", Sub(f) Clicar(f, Sub()
+                                                     DirectCast(f, frmRelatorio).tstRazao.PerformClick()
+                                                     f.Close()
+                                                 End Sub))
+        AoAbrir("frmRazao", Sub(f)
+                                Dim r = DirectCast(f, frmRazao)
+                                File.Delete(Path.Combine(Pasta, "flivro.fdb"))
+                                Clicar(f, Sub()
+                                              Try
+                                                  r.btnOK.PerformClick()
+                                              Catch ex As Exception
+                                                  erro = ex
+                                              End Try
+                                              aberto = r.Visible
+                                              r.btnCancelar.PerformClick()
+                                          End Sub)
+                            End Sub)
+        frm.tstListagem.PerformClick()
+
+        Assert.Null(erro)
+        Assert.True(aberto)
+        Assert.StartsWith("Banco de dados com problemas.", Mensagens.Single())
+    End Sub
+
+    <Fact>
     Public Sub Recibo_da_entrada_escolhida_e_recibo_manual()
         NovoBanco()
         Lancar()
