@@ -289,7 +289,7 @@ Partial Class frmRecibo
         'txtCpfEmitente
         '
         Me.txtCpfEmitente.Location = New System.Drawing.Point(114, 91)
-        Me.txtCpfEmitente.MaxLength = 10
+        Me.txtCpfEmitente.MaxLength = 18
         Me.txtCpfEmitente.Name = "txtCpfEmitente"
         Me.txtCpfEmitente.Size = New System.Drawing.Size(109, 20)
         Me.txtCpfEmitente.TabIndex = 14

@@ -410,6 +410,8 @@ Public Class frmRecibo
                 strEmitente = dSetReciboXml.Tables(0).Rows(0).Item(0).ToString
                 strLocal = dSetReciboXml.Tables(0).Rows(0).Item(1).ToString
             Catch ex As Exception
+                ' The table read from the file is dropped, so the new one below is Tables(0).
+                dSetReciboXml.Tables.Clear()
                 criarDoZero = True
             End Try
         End If
@@ -1180,9 +1182,8 @@ Public Class frmRecibo
             strCmd = String.Empty
             ' The LEFT JOIN yields one row per day, and the outer filter keeps only rows with a
             ' value, so days without entries drop out. ES 'T' selects income here, and 'F' below
-            ' selects expenses. In SQL, || with a NULL operand gives NULL, so an entry without a
-            ' complementary text has a NULL Historico.
-            strCmd = "SELECT  DiaSaldoAtual AS Dia, (HistoricoES || ' ' || HistoricoComplementar) AS Historico, colEntrada AS Valor FROM " _
+            ' selects expenses. An entry without a complementary text shows its Historico alone.
+            strCmd = "SELECT  DiaSaldoAtual AS Dia, (HistoricoES || ' ' || COALESCE(HistoricoComplementar, '')) AS Historico, colEntrada AS Valor FROM " _
             + "(SELECT S.IdSaldo, S.DiaSaldoAtual, Ent.HistoricoES, Ent.HistoricoComplementar, " _
             + "CASE WHEN (Ent.ES='T') Then Ent.ValorES ELSE null END AS colEntrada " _
             + "FROM " + strLivroVersao + " AS S " _
@@ -1199,7 +1200,7 @@ Public Class frmRecibo
             objAdaptadorF.Fill(dSetReciboEntrada, "reciboEntrada")
 
             'Preencher dSetReciboSaida
-            strCmd = "SELECT  DiaSaldoAtual AS Dia,  (HistoricoES || ' ' || HistoricoComplementar) AS Historico, colSaida AS Valor FROM " _
+            strCmd = "SELECT  DiaSaldoAtual AS Dia,  (HistoricoES || ' ' || COALESCE(HistoricoComplementar, '')) AS Historico, colSaida AS Valor FROM " _
                 & "(SELECT S.IdSaldo, S.DiaSaldoAtual, Ent.HistoricoES, Ent.HistoricoComplementar, " _
                 & "CASE WHEN (Ent.ES='F') Then Ent.ValorES ELSE null END AS colSaida " _
                 & "FROM " + strLivroVersao + " AS S " _
@@ -1238,14 +1239,15 @@ Public Class frmRecibo
         LimparRecibo()
         dGridRecibo.DataSource = Nothing
 
+        ' After a failed load there are no tables, and the grid stays empty.
         If rb.Name = "rdEntrada" Then
-            If dSetReciboEntrada.Tables(0).Rows.Count > 0 Then
+            If dSetReciboEntrada.Tables.Count > 0 AndAlso dSetReciboEntrada.Tables(0).Rows.Count > 0 Then
                 dGridRecibo.DataSource = dSetReciboEntrada.Tables(0)
                 ConfigurarGridRecibo()
                 dGridRecibo.ClearSelection()
             End If
         ElseIf rb.Name = "rdSaida" Then
-            If dSetReciboSaida.Tables(0).Rows.Count > 0 Then
+            If dSetReciboSaida.Tables.Count > 0 AndAlso dSetReciboSaida.Tables(0).Rows.Count > 0 Then
                 dGridRecibo.DataSource = dSetReciboSaida.Tables(0)
                 ConfigurarGridRecibo()
                 dGridRecibo.ClearSelection()

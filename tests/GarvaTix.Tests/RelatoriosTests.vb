@@ -25,6 +25,14 @@ Public Class RelatoriosTests
         f.Close()
     End Sub
 
+    ''' <summary>Cada caractere chega ao campo como uma tecla (WM_CHAR), como o usuario digita.</summary>
+    Private Sub Digitar(campo As TextBox, texto As String)
+        Dim wndProc = GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each c As Char In texto
+            wndProc.Invoke(campo, {Message.Create(campo.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
     ''' <summary>Clique depois que a acao do dialogo termina, para que o dialogo seguinte tambem seja respondido.</summary>
     Private Sub Clicar(f As Form, clique As MethodInvoker)
         f.BeginInvoke(clique)
@@ -104,6 +112,42 @@ Public Class RelatoriosTests
     End Sub
 
     <Fact>
+    Public Sub Recibo_sem_o_banco_mostra_o_erro_e_troca_entre_entradas_e_saidas()
+        NovoBanco()
+        Dim frm = Iniciar()
+        File.Delete(Path.Combine(Pasta, "flivro.fdb"))
+        Dim erro As Exception = Nothing
+        AoAbrir("frmRecibo", Sub(f) Clicar(f, Sub()
+                                                  Try
+                                                      DirectCast(f, frmRecibo).rdSaida.PerformClick()
+                                                  Catch ex As Exception
+                                                      erro = ex
+                                                  End Try
+                                                  f.Close()
+                                              End Sub))
+        frm.tstRecibo.PerformClick()
+
+        Assert.Null(erro)
+        Assert.StartsWith("Sem acesso ao Banco de dados.", Mensagens.Single())
+    End Sub
+
+    <Fact>
+    Public Sub Recibo_com_recibo_xml_sem_o_local_volta_ao_padrao()
+        NovoBanco()
+        File.WriteAllText(Path.Combine(Pasta, "recibo.xml"), "<NewDataSet><Table1><emitente>Loja</emitente></Table1></NewDataSet>")
+        Dim frm = Iniciar()
+        Dim local As String = Nothing
+        AoAbrir("frmRecibo", Sub(f)
+                                 local = DirectCast(f, frmRecibo).txtLocal.Text
+                                 f.Close()
+                             End Sub)
+        frm.tstRecibo.PerformClick()
+
+        Assert.Equal("Cidade-Estado, ", local)
+        Assert.Contains("<local>Cidade-Estado, </local>", File.ReadAllText(Path.Combine(Pasta, "recibo.xml")))
+    End Sub
+
+    <Fact>
     Public Sub Recibo_da_entrada_escolhida_e_recibo_manual()
         NovoBanco()
         Lancar()
@@ -113,6 +157,8 @@ Public Class RelatoriosTests
         AoAbrir("frmRecibo", Sub(f)
                                  Dim r = DirectCast(f, frmRecibo)
                                  r.txtRecebiDe.Text = "Cliente"
+                                 r.txtCpfEmitente.Text = ""
+                                 Digitar(r.txtCpfEmitente, "11.222.333/0001-44")
                                  r.dGridRecibo.Rows(0).Selected = True
                                  Clicar(f, AddressOf r.btnEmitirRecibo.PerformClick)
                              End Sub)
@@ -130,10 +176,13 @@ Public Class RelatoriosTests
         Assert.Equal(2, fontes.Count)
         Dim linha = fontes(0)("RowsSelecionadas").Rows.Cast(Of DataRow).Single()
         Assert.Equal({"10/03/2026", "150,00"}, {CStr(linha("DIA")), CStr(linha("VALOR"))})
+        ' A entrada sem historico complementar mostra o historico.
+        Assert.Equal("Venda", Trim(Convert.ToString(linha("HISTORICO"))))
         Assert.Equal("150,00", fontes(0)("Totais").Rows(0)("Valor").ToString())
         Assert.Equal({"Totais"}, fontes(1).Keys.ToArray())
         Assert.Equal("80,00", fontes(1)("Totais").Rows(0)("Valor").ToString())
         Assert.Contains("Pintura da fachada", arrRecibo(0))
+        Assert.Equal("CpfEmitente: 11.222.333/0001-44", parametros(0).Split(CChar(vbLf)).Single(Function(l) l.StartsWith("CpfEmitente")))
         Assert.Empty(Mensagens)
     End Sub
 End Class
