@@ -88,10 +88,10 @@ Public Class frmPropriedades
             Dim dteLastDay As DateTime
             Dim blDtLastDay As Boolean = GetLastDay()
 
-            ' Reached when no row has a balance or the query failed. The carried-over table must
-            ' then hold at least one row, or Rows(0) throws.
+            ' Reached when no row has a balance or the query failed. An empty carried-over table
+            ' then gives False.
             If Not blDtLastDay Then
-                'this case never happen
+                If dSetSaldoAnterior.Tables(0).Rows.Count = 0 Then Return False
                 dteDiaAnterior = Convert.ToDateTime(dSetSaldoAnterior.Tables(0).Rows(0).Item(1))
                 decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0).Item(2))
                 blRetorno = True
@@ -109,6 +109,7 @@ Public Class frmPropriedades
                         ' 1 January within the recorded range takes the balance from the
                         ' carried-over table.
                         If dteDiaPesquisa.Day = 1 And dteDiaPesquisa.Month = 1 Then
+                            If dSetSaldoAnterior.Tables(0).Rows.Count = 0 Then Return False
                             dteDiaAnterior = Convert.ToDateTime(dSetSaldoAnterior.Tables(0).Rows(0).Item(1))
                             decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0).Item(2))
                             blRetorno = True
@@ -465,6 +466,9 @@ Public Class frmPropriedades
             objAdaptadorF.Fill(dSetSumES, "sumES")
 
         Catch ex As Exception
+            MsgBox("Banco de dados com problemas." & vbCrLf & _
+           "O sistema retornou-SumEntradaSaida-:" & vbCrLf & _
+               ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
             Exit Sub
 
         Finally

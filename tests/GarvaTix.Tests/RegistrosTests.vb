@@ -142,4 +142,20 @@ Public Class RegistrosTests
         Assert.Equal("150,00|40,00|110,00|10/03/2026", mostrado)
         Assert.Empty(Mensagens)
     End Sub
+
+    <Fact>
+    Public Sub Propriedades_sem_saldo_anterior_nem_saldos_mostra_o_formulario()
+        NovoBanco()
+        Dim frm = Iniciar()
+        ' Ao iniciar, o programa poe uma linha em SaldoAnterior2026 vazia; aqui ela some depois.
+        Executar("DELETE FROM SaldoAnterior2026")
+        Dim mostrado As String = Nothing
+        AoAbrir("frmPropriedades", Sub(f)
+                                       Dim pr = DirectCast(f, frmPropriedades)
+                                       mostrado = pr.lblAno.Text & "|" & pr.lblSaldoAnterior.Text
+                                       pr.btnOk.PerformClick()
+                                   End Sub)
+        frm.tstPropriedade.PerformClick()
+        Assert.Equal("2026|888.888.888,00", mostrado)
+    End Sub
 End Class
