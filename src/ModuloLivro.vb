@@ -182,7 +182,10 @@ Module ModuloLivro
     Public arrCifra() As String = {"3h", "f0", "E3", "f1", "fA", "EA", "3E", "0A", "1E", "E1"}
     Public arrRecibo(5) As String
     Public arrParametros(10) As String
-    Public strConexaoServer_NotEmbedded As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
+    'Usuario e senha do servidor Firebird: linhas ServerUser e ServerPassword do arquivo config
+    Public strUsuarioServer As String = "SYSDBA"
+    Public strSenhaServer As String = "masterkey"
+    Public strConexaoServer_NotEmbedded As String = "Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
 
     '10abr2018. para manipular a inclusao dos arquivos entradasaida e saldo dos varios anos
     Public anoAincluir As Integer
@@ -1497,6 +1500,7 @@ Module ModuloLivro
             Dim rowsAffected As Integer = 0
             rowsAffected = cmndInsert.ExecuteNonQuery()
         Catch ex As Exception
+            MsgBox("Saldo anterior não gravado em " + tabela + "." + vbCrLf + "O sistema retornou: " + ex.Message, MsgBoxStyle.Critical, "ERRO...")
         Finally
             myConexaoF.Close()
         End Try
@@ -2513,7 +2517,7 @@ Module ModuloLivro
     End Function
 
     Sub Write_configTXT()
-        ReDim arrConfig(8)
+        ReDim arrConfig(10)
         arrConfig.SetValue("ServerAddress = " + strEnderecoServer, 0)
         arrConfig.SetValue("MinMax = " + strMinMax, 1)
         arrConfig.SetValue("wSize = " + wSize.ToString, 2)
@@ -2523,6 +2527,8 @@ Module ModuloLivro
         arrConfig.SetValue("prnPrinter = " + prnPrinter, 6)
         arrConfig.SetValue("Tamanho da Fonte = " + prnFonte.ToString, 7)
         arrConfig.SetValue("Largura do Papel = " + prnLarguraPapel.ToString, 8)
+        arrConfig.SetValue("ServerUser = " + strUsuarioServer, 9)
+        arrConfig.SetValue("ServerPassword = " + strSenhaServer, 10)
 
         Dim configPath As String = Application.StartupPath + "/" + strConfigFile
         Try
@@ -2571,6 +2577,8 @@ Module ModuloLivro
                 Case "prnPrinter" : prnPrinter = valor
                 Case "Tamanho da Fonte" : If ehNumero Then prnFonte = numero
                 Case "Largura do Papel" : If ehNumero Then prnLarguraPapel = numero
+                Case "ServerUser" : strUsuarioServer = valor
+                Case "ServerPassword" : strSenhaServer = valor
             End Select
         Next
     End Sub

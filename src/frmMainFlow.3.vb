@@ -261,7 +261,7 @@ Partial Public Class frmMainFlow
 
 	Private Function Conectar_ao_Servidor_BancoDeDados() As Boolean
 		'Desc: versao cliente - banco de dados no servidor da rede
-		strConexaoF = strConexaoServer_NotEmbedded & strEnderecoServer
+		strConexaoF = "User=" & strUsuarioServer & ";Password=" & strSenhaServer & ";" & strConexaoServer_NotEmbedded & strEnderecoServer
 		myConexaoF.ConnectionString = strConexaoF
 		Try
 			myConexaoF.Open()

@@ -5,6 +5,7 @@ Public Class RedeTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Encerrar()
         versaoClient = False
+        strSenhaServer = "masterkey"
     End Sub
 
     Private Sub ConfigCliente(endereco As String)
@@ -45,6 +46,22 @@ Public Class RedeTests
                                   End Sub)
         frm.mnuEndServer.PerformClick()
         Assert.Equal(endereco, enderecoMostrado)
+    End Sub
+
+    <Fact>
+    Public Sub Cliente_usa_a_senha_do_arquivo_config()
+        NovoBanco()
+        ' Um banco que o servidor abre com a senha certa: so a senha do arquivo o recusa.
+        Dim banco As String = Path.Combine(Path.GetTempPath(), "garvatix_servidor_senha.fdb")
+        File.Delete(banco)
+        File.Copy(Path.Combine(Pasta, "flivro.fdb"), banco)
+        Process.Start("chmod", "666 " & banco).WaitForExit()
+        Dim endereco As String = "localhost:" & banco
+        versaoClient = True
+        File.WriteAllLines(Path.Combine(Pasta, "rfConfig_cliente.txt"), {"ServerAddress = " & endereco, "ServerUser = SYSDBA", "ServerPassword = outra"})
+        Dim frm = Iniciar()
+        Assert.Contains(Mensagens, Function(m) m.Contains(endereco) AndAlso m.Contains("Endereço do Servidor"))
+        Assert.False(frm.mnuLivro.Enabled)
     End Sub
 
     <Fact>
