@@ -107,6 +107,25 @@ Public Class RegistrosTests
     End Sub
 
     <Fact>
+    Public Sub Empresa_que_o_banco_recusa_fica_como_estava()
+        NovoBanco()
+        Executar("INSERT INTO Owner (NomeOwner, EnderecoOwner, TelefoneOwner) VALUES ('Loja', 'Rua das Flores, 10', '(11) 3333-4444')")
+        Dim frm = Iniciar()
+        ' O campo aceita 40 caracteres; a coluna TelefoneOwner, 20.
+        AoAbrir("frmEmpresa", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                  Dim emp = DirectCast(f, frmEmpresa)
+                                                                  emp.txtTelEmpresa.Text = "(11) 3333-4444 / (11) 98765-4321"
+                                                                  emp.btnSalvar.PerformClick()
+                                                                  emp.btnCancelar.PerformClick()
+                                                              End Sub)))
+        frm.mnuEmpresa.PerformClick()
+        Assert.Contains(Mensagens, Function(m) m.Contains("-InsertOwner-"))
+        Assert.DoesNotContain("Empresa cadastrada com sucesso!", Mensagens)
+        Dim owner = Consultar("SELECT EnderecoOwner, TelefoneOwner FROM Owner").Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"Rua das Flores, 10", "(11) 3333-4444"}, owner.ItemArray)
+    End Sub
+
+    <Fact>
     Public Sub Propriedades_mostra_totais_e_saldo()
         NovoBanco()
         Executar("INSERT INTO EntradaSaida2026 (IdSaldo, HistoricoES, ValorES, ES) VALUES (69, 'Venda', 150, 'T')")
@@ -122,5 +141,21 @@ Public Class RegistrosTests
         frm.tstPropriedade.PerformClick()
         Assert.Equal("150,00|40,00|110,00|10/03/2026", mostrado)
         Assert.Empty(Mensagens)
+    End Sub
+
+    <Fact>
+    Public Sub Propriedades_sem_saldo_anterior_nem_saldos_mostra_o_formulario()
+        NovoBanco()
+        Dim frm = Iniciar()
+        ' Ao iniciar, o programa poe uma linha em SaldoAnterior2026 vazia; aqui ela some depois.
+        Executar("DELETE FROM SaldoAnterior2026")
+        Dim mostrado As String = Nothing
+        AoAbrir("frmPropriedades", Sub(f)
+                                       Dim pr = DirectCast(f, frmPropriedades)
+                                       mostrado = pr.lblAno.Text & "|" & pr.lblSaldoAnterior.Text
+                                       pr.btnOk.PerformClick()
+                                   End Sub)
+        frm.tstPropriedade.PerformClick()
+        Assert.Equal("2026|888.888.888,00", mostrado)
     End Sub
 End Class
