@@ -1459,6 +1459,7 @@ Module ModuloLivro
             If dSetGenerator.Tables.Count > 0 Then
             End If
         Catch ex As Exception
+            MsgBox("Banco de dados com problemas." + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
         Finally
             myConexaoF.Close()
         End Try
@@ -1474,6 +1475,7 @@ Module ModuloLivro
             If dSetTrigger.Tables.Count > 0 Then
             End If
         Catch ex As Exception
+            MsgBox("Banco de dados com problemas." + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
         Finally
             myConexaoF.Close()
         End Try

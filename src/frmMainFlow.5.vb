@@ -1016,7 +1016,10 @@ Partial Public Class frmMainFlow
             Exit Sub
         End If
 
-        RecalcularTodosSaldos()
+        If RecalcularTodosSaldos() = False Then
+            Cursor = Cursors.Default
+            Exit Sub
+        End If
         UpdateSaldo_com_dSetSaldo()
 
         cliqueGridLivro = False

@@ -83,6 +83,26 @@ Public Class EntradasSaidasTests
     End Sub
 
     <Fact>
+    Public Sub Zerar_dia_exclui_o_movimento_e_sem_o_banco_nao_anuncia_sucesso()
+        Dim frm = LancarVendaEAluguel()
+        Dim banco As String = Path.Combine(Pasta, "flivro.fdb")
+        Dim fora As String = Path.Combine(Pasta, "usados", "fora.fdb")
+        ClicarLinha(frm.dGridLivro, 9)
+        ' Sem o banco, o recalculo dos saldos falha: o sucesso nao e anunciado.
+        File.Move(banco, fora)
+        frm.btnZerarLinha.PerformClick()
+        File.Move(fora, banco)
+        Assert.DoesNotContain("Entradas e saídas excluídas. Livro Caixa atualizado!", Mensagens)
+
+        Mensagens.Clear()
+        ClicarLinha(frm.dGridLivro, 9)
+        frm.btnZerarLinha.PerformClick()
+        Assert.Equal(0, MovimentoDoDia().Rows.Count)
+        Assert.Equal("Entradas e saídas excluídas. Livro Caixa atualizado!", Mensagens.Last())
+        Assert.Equal(DBNull.Value, Consultar("SELECT SaldoAtual FROM Saldo2026 WHERE DiaSaldoAtual = @p0", dia).Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub Salvar_com_valor_zero_avisa_e_nada_acrescenta()
         Dim frm = AbrirDia()
         SalvarEntrada(frm, "0")
