@@ -2758,13 +2758,13 @@ Module ModuloLivro
     End Function
 
     Public Function ValidarSenha_em_AutorDLL() As Boolean
-        Dim public_dirPath As String
-        public_dirPath = Application.StartupPath
-        Dim public_author As String
-        public_author = public_dirPath + "/autor.dll"
-        Dim public_file As New FileInfo(public_author)
+        Dim dirPath As String
+        dirPath = Application.StartupPath
+        Dim author As String
+        author = dirPath + "/autor.dll"
+        Dim file As New FileInfo(author)
 
-        If Not public_file.Exists Then
+        If Not file.Exists Then
             CriarArquivoSenha_DLL(strSenhaMaster)
             arrSenha.SetValue(1, 0)
             arrSenha.SetValue(1, 1)

@@ -118,7 +118,7 @@ Public Class frmEmpresa
         End If
 
     End Sub
-    Private Sub txtCpfEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCnpjEmpresa.Click
+    Private Sub txtCnpjEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCnpjEmpresa.Click
         ' With prompts and literals excluded, an empty Text means no digit has been typed.
         txtCnpjEmpresa.TextMaskFormat = Windows.Forms.MaskFormat.ExcludePromptAndLiterals
         If txtCnpjEmpresa.Text = "" Then

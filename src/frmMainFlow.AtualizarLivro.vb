@@ -246,13 +246,13 @@ Partial Public Class frmMainFlow
         Dim dSetTransaction As OleDbTransaction
         Dim intResultado As Integer
         Dim decSaldo, dblSaldoAnterior As Decimal
-        Dim intSaldoAnterior As Integer
+        Dim intAnoSaldoAnterior As Integer
         Dim myBool As Boolean
 
         'Usado para atualizar o SALDO com o último saldo
-        intSaldoAnterior = diaSelGridLivro.Year
-        intSaldoAnterior = intSaldoAnterior - 1
-        myBool = GetSaldoDaTabelaSaldo(intSaldoAnterior)
+        intAnoSaldoAnterior = diaSelGridLivro.Year
+        intAnoSaldoAnterior = intAnoSaldoAnterior - 1
+        myBool = GetSaldoDaTabelaSaldo(intAnoSaldoAnterior)
         If myBool = True Then
             If dSetSaldoAnterior.Tables(0).Rows(0)(2) Is System.DBNull.Value Then
                 decSaldoAnterior = 0

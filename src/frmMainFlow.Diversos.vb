@@ -289,7 +289,7 @@ Partial Public Class frmMainFlow
         frmRecibo.ShowDialog()
     End Sub
 
-    Private Sub tstHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHistorico.Click
+    Private Sub mnuHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHistorico.Click
         'no save
         'no verificação dos saldos
         frmHistorico2.Show()
@@ -353,16 +353,16 @@ Partial Public Class frmMainFlow
         '   criar tabela CriarTableSaldoAnteriorXXXX
         '       alterar para INT gen Id SaldoAnterior
         '       update saldoAnteriorXXXX
-        Dim temp As New ArrayList
+        Dim arrTabelas As New ArrayList
         Dim resposta As Boolean = False
         Dim sizeTab As Integer
         Dim strnew As String
 
-        temp.Clear()
-        temp = GetTablesSaldoAnterior()
-        sizeTab = temp.Count
+        arrTabelas.Clear()
+        arrTabelas = GetTablesSaldoAnterior()
+        sizeTab = arrTabelas.Count
         For i = 0 To sizeTab - 1
-            strnew = temp(i).ToString()
+            strnew = arrTabelas(i).ToString()
             ' Option Compare Text makes this comparison case-insensitive, and Trim drops padding
             ' around the returned names.
             If Trim(strnew) = strSaldoAnteriorVersao Then
@@ -636,7 +636,7 @@ Partial Public Class frmMainFlow
         Dim anoStr As String
         Dim mesStr As String
         Dim diaStr As String
-        Dim ind, siteq As Integer
+        Dim ind, newIndex As Integer
         Dim maxCnt As Integer
         Dim newFileName As String = String.Empty
         Dim oldIndex As String
@@ -665,18 +665,18 @@ Partial Public Class frmMainFlow
                 ElseIf sigla.Length = 20 Then
                     'já tem uma variação, cria nova variação
                     oldIndex = sigla.Substring(18, 1)
-                    siteq = CInt(oldIndex)
-                    siteq = siteq + 1
-                    sigla = sigla.Substring(0, 17) & "(" & siteq & ")"
+                    newIndex = CInt(oldIndex)
+                    newIndex = newIndex + 1
+                    sigla = sigla.Substring(0, 17) & "(" & newIndex & ")"
                     newFileName = System.IO.Path.Combine(pathBackups, sigla & ".FDB")
                 Else    '>20
                     ' For two or more digits, the number starts at index 18 and stops before the
                     ' closing parenthesis. For "(10)" the length is 21, so Substring(18, 2) reads
                     ' "10".
                     oldIndex = sigla.Substring(18, sigla.Length - 1 - 18)
-                    siteq = CInt(oldIndex)
-                    siteq = siteq + 1
-                    sigla = sigla.Substring(0, 17) & "(" & siteq & ")"
+                    newIndex = CInt(oldIndex)
+                    newIndex = newIndex + 1
+                    sigla = sigla.Substring(0, 17) & "(" & newIndex & ")"
                     newFileName = System.IO.Path.Combine(pathBackups, sigla & ".FDB")
                 End If
             Else

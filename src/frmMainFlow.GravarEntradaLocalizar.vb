@@ -258,17 +258,17 @@ Partial Public Class frmMainFlow
   ''' Writes the modified rows of dSetLivroAnterior to the previous year's ledger table.
   ''' </summary>
   Private Sub UpdateLivro_com_dSetLivroAnterior()
-    Dim DiaMovimentoAtivo As String
-    DiaMovimentoAtivo = strLivroVersao
+    Dim strAno As String
+    strAno = strLivroVersao
     ' strLivroVersao needs at least 9 characters, with digits at positions 5 to 8. For example,
     ' "Livro2021" gives 2021, then 2020, then "Livro2020". A shorter string throws
     ' ArgumentOutOfRangeException, and non-digits throw FormatException.
-    DiaMovimentoAtivo = DiaMovimentoAtivo.Substring(5, 4)
-    Dim conv As Integer
-    conv = Integer.Parse(DiaMovimentoAtivo)
-    conv = conv - 1
+    strAno = strAno.Substring(5, 4)
+    Dim intAnoAnterior As Integer
+    intAnoAnterior = Integer.Parse(strAno)
+    intAnoAnterior = intAnoAnterior - 1
     Dim strLivroAnterior As String
-    strLivroAnterior = "Livro" & Convert.ToString(conv)
+    strLivroAnterior = "Livro" & Convert.ToString(intAnoAnterior)
     Dim strSQL As String
     strSQL = "UPDATE " & strLivroAnterior
     strSQL += " SET dia=parDia, historico=parHistorico, entrada=parEntrada, Saida=parSaida, "

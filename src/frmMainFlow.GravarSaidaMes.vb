@@ -54,10 +54,10 @@ Partial Public Class frmMainFlow
         ' ES is a fixed value here as on the update command, so every row saved through this
         ' adapter is written with "F".
         objAdaptadorF.InsertCommand.Parameters.Add("@ES", FbDbType.Char).Value = "F"
-        Dim pI3 As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@IdPessoa", FbDbType.Integer)
-        pI3.SourceColumn = "IdPessoa"
-        Dim pI2 As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@IdHistorico", FbDbType.Integer)
-        pI2.SourceColumn = "IdHistorico"
+        Dim pIdPessoa As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@IdPessoa", FbDbType.Integer)
+        pIdPessoa.SourceColumn = "IdPessoa"
+        Dim pIdHistorico As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@IdHistorico", FbDbType.Integer)
+        pIdHistorico.SourceColumn = "IdHistorico"
 
         Dim SQL_DeleteES As String = ""
         SQL_DeleteES += "DELETE   FROM " & strEntradaSaidaVersao & " WHERE IdES=@IdES"
@@ -613,9 +613,9 @@ Partial Public Class frmMainFlow
     ''' </summary>
     Private Sub mnuConectar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConectar.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim connectionPoint As Boolean = Conectar_ao_Servidor_BancoDeDados()
+        Dim conectou As Boolean = Conectar_ao_Servidor_BancoDeDados()
         Me.Cursor = Cursors.Default
-        If Not connectionPoint Then Exit Sub
+        If Not conectou Then Exit Sub
 
         formLoading = True
         arrLivroVersao = GetTablesLivro()

@@ -203,13 +203,13 @@ Partial Public Class frmMainFlow
         Try
             myConexao.Open()
 
-            Dim strCmdSelectSaida As String = String.Empty
-            strCmdSelectSaida = "SELECT * FROM "
-            strCmdSelectSaida &= strLivroVersao
-            strCmdSelectSaida &= " ORDER BY Dia"
-            Dim comSelectSaida As New OleDbCommand(strCmdSelectSaida, myConexao)
+            Dim strCmdSelectLivro As String = String.Empty
+            strCmdSelectLivro = "SELECT * FROM "
+            strCmdSelectLivro &= strLivroVersao
+            strCmdSelectLivro &= " ORDER BY Dia"
+            Dim comSelectLivro As New OleDbCommand(strCmdSelectLivro, myConexao)
 
-            objAdaptador.SelectCommand = comSelectSaida
+            objAdaptador.SelectCommand = comSelectLivro
 
             ' Preenche o DataSet selecionando todas as linhas da tabela: LIVRO
             objAdaptador.Fill(dSetLivro, "livro")
@@ -543,8 +543,8 @@ Partial Public Class frmMainFlow
         Dim paraDate As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@DiaSaldoAtual", FbDbType.Date)
         paraDate.SourceColumn = "DiaSaldoAtual"
 
-        Dim paraHistorico As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@SaldoAtual", FbDbType.Numeric)
-        paraHistorico.SourceColumn = "SaldoAtual"
+        Dim paraSaldoAtual As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@SaldoAtual", FbDbType.Numeric)
+        paraSaldoAtual.SourceColumn = "SaldoAtual"
 
         objAdaptadorF.InsertCommand.Parameters.Add("@Historico", FbDbType.VarChar, 25, "Historico")
 
@@ -594,8 +594,8 @@ Partial Public Class frmMainFlow
         Dim paraDate As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@DiaSaldoAtual", FbDbType.Date)
         paraDate.SourceColumn = "DiaSaldoAtual"
 
-        Dim paraHistorico As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@SaldoAtual", FbDbType.Numeric)
-        paraHistorico.SourceColumn = "SaldoAtual"
+        Dim paraSaldoAtual As FbParameter = objAdaptadorF.InsertCommand.Parameters.Add("@SaldoAtual", FbDbType.Numeric)
+        paraSaldoAtual.SourceColumn = "SaldoAtual"
 
         objAdaptadorF.InsertCommand.Parameters.Add("@Historico", FbDbType.VarChar, 25, "Historico")
 

@@ -343,9 +343,9 @@ Partial Public Class frmMainFlow
 
             Dim fonte As New Font(dGridLivro.DefaultCellStyle.Font.FontFamily, 7.0F, FontStyle.Regular)
 
-            Dim colunas As Integer = dGridLivro.Rows.Count
+            Dim linhas As Integer = dGridLivro.Rows.Count
 
-            If colunas > 0 Then
+            If linhas > 0 Then
 
             End If
 
@@ -435,9 +435,9 @@ Partial Public Class frmMainFlow
 
         '###########################################################################
 
-        Dim colunas As Integer = dGridLivro.Rows.Count
+        Dim linhas As Integer = dGridLivro.Rows.Count
 
-        If colunas > 0 Then
+        If linhas > 0 Then
             dGridLivro.Rows(0).Selected = False
         End If
 

@@ -122,17 +122,17 @@ Partial Public Class frmMainFlow
 				Me.Cursor = Cursors.WaitCursor
 				' The wait cursor covers the server connection attempt. On failure the form opens
 				' without a database, using check point 2.
-				Dim connectionPoint As Boolean = Conectar_ao_Servidor_BancoDeDados()
+				Dim conectou As Boolean = Conectar_ao_Servidor_BancoDeDados()
 				Me.Cursor = Cursors.Default
-				If Not connectionPoint Then
+				If Not conectou Then
 					Dim checkPoint As Integer = 2
 					IniciarSemBancoDados(checkPoint)
 					formLoading = False
 					Exit Sub
 				End If
 			Else
-				Dim connectionPoint As Boolean = DatabaseFirebird_Embedded()
-				If Not connectionPoint Then
+				Dim conectou As Boolean = DatabaseFirebird_Embedded()
+				If Not conectou Then
 					formLoading = False
 					Exit Sub
 				End If
@@ -160,7 +160,7 @@ Partial Public Class frmMainFlow
 				formLoading = False
 				Exit Sub
 			Else
-				Dim nMesComSaldo As Integer
+				Dim idSaldoMaisRecente As Integer
 				' With exactly one book its name is used directly and the open-book menu stays
 				' disabled. With several, the menu is enabled and UpdateMultiLivro chooses the
 				' book.
@@ -172,11 +172,11 @@ Partial Public Class frmMainFlow
 					' "SaldoAnterior2024".
 					strEntradaSaidaVersao = "EntradaSaida" & strLivroVersao.Substring(5, 4)
 					strSaldoAnteriorVersao = "SaldoAnterior" & strLivroVersao.Substring(5, 4)
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				ElseIf arrLivroVersao.Count > 1 Then
 					mnuAbrirLivro.Enabled = True
 					UpdateMultiLivro()
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				End If
 
 				' Characters 5 to 8 of the book name must be a four-digit year. A name shorter
@@ -184,7 +184,7 @@ Partial Public Class frmMainFlow
 				' throw FormatException. When several books exist, UpdateMultiLivro must have set
 				' strSaldoVersao before this line runs.
 				Dim nAno As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
-				Dim dDay As Date = GetDiaLastDay(nAno, nMesComSaldo)
+				Dim dDay As Date = GetDiaLastDay(nAno, idSaldoMaisRecente)
 				' GetDiaLastDay returning this fixed date is treated as "no month with a balance",
 				' so January of that book's year is shown instead.
 				If dDay.Date = #3/20/2000# Then
@@ -403,8 +403,8 @@ Partial Public Class frmMainFlow
 				End If
 			End If
 
-			Dim connectionPoint As Boolean = DatabaseFirebird_Embedded()
-			If Not connectionPoint Then
+			Dim conectou As Boolean = DatabaseFirebird_Embedded()
+			If Not conectou Then
 				Exit Sub
 			End If
 			strLivroVersao = String.Empty
@@ -425,21 +425,21 @@ Partial Public Class frmMainFlow
 				formLoading = False
 				Exit Sub
 			Else
-				Dim nMesComSaldo As Integer
+				Dim idSaldoMaisRecente As Integer
 				If arrLivroVersao.Count = 1 Then
 					strLivroVersao = arrLivroVersao.Item(0).ToString
 					strSaldoVersao = arrLivroVersao.Item(0).ToString
 					strEntradaSaidaVersao = "EntradaSaida" & strLivroVersao.Substring(5, 4)
 					strSaldoAnteriorVersao = "SaldoAnterior" & strLivroVersao.Substring(5, 4)
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				ElseIf arrLivroVersao.Count > 1 Then
 					mnuAbrirLivro.Enabled = True
 					UpdateMultiLivro()
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				End If
 
 				Dim nAno As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
-				Dim dDay As Date = GetDiaLastDay(nAno, nMesComSaldo)
+				Dim dDay As Date = GetDiaLastDay(nAno, idSaldoMaisRecente)
 				If dDay.Date = #3/20/2000# Then
 					mesSelecionado = 1
 					anoSelecionado = nAno
@@ -525,11 +525,11 @@ Partial Public Class frmMainFlow
 
 			Dim strDirConfig As String = Application.StartupPath
 			Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-			Dim connectionPoint As Boolean
+			Dim conectou As Boolean
 
-			' connectionPoint is never assigned above, so it stays False. This branch always
+			' conectou is never assigned above, so it stays False. This branch always
 			' starts without a database, using check point 2.
-			If connectionPoint = False Then
+			If conectou = False Then
 				Dim checkPoint As Integer = 2
 				IniciarSemBancoDados(checkPoint)
 				formLoading = False
@@ -553,21 +553,21 @@ Partial Public Class frmMainFlow
 				Me.Cursor = Cursors.Default
 				Exit Sub
 			Else
-				Dim nMesComSaldo As Integer
+				Dim idSaldoMaisRecente As Integer
 				If arrLivroVersao.Count = 1 Then
 					strLivroVersao = arrLivroVersao.Item(0).ToString
 					strSaldoVersao = arrLivroVersao.Item(0).ToString
 					strEntradaSaidaVersao = "EntradaSaida" & strLivroVersao.Substring(5, 4)
 					strSaldoAnteriorVersao = "SaldoAnterior" & strLivroVersao.Substring(5, 4)
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				ElseIf arrLivroVersao.Count > 1 Then
 					mnuAbrirLivro.Enabled = True
 					UpdateMultiLivro()
-					nMesComSaldo = GetLivroYYYYMaisRecenteComSaldo()
+					idSaldoMaisRecente = GetLivroYYYYMaisRecenteComSaldo()
 				End If
 
 				Dim nAno As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
-				Dim dDay As Date = GetDiaLastDay(nAno, nMesComSaldo)
+				Dim dDay As Date = GetDiaLastDay(nAno, idSaldoMaisRecente)
 				If dDay.Date = #3/20/2000# Then
 					mesSelecionado = 1
 					anoSelecionado = nAno

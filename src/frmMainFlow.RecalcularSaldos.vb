@@ -11,7 +11,7 @@ Partial Public Class frmMainFlow
 
     Private Sub RecalcularTodosSaldos_old_Out2012()
 
-        Dim blnPrimeiroLivroSaldoNaoNulo As Boolean = False
+        Dim blnAposUltimoLancamento As Boolean = False
         Dim intAnoAnterior As Integer
         Dim intAnoSaldo As Integer
         Dim intQtdeES As Integer
@@ -99,11 +99,11 @@ Partial Public Class frmMainFlow
             ' every later row, because nothing resets it. This relies on the book rows coming in
             ' ascending id order. Every book after that point is cleared, whatever its carried
             ' balance.
-            If intIdUltimoDiaSubseq > intIdUltimoDiaLancFeito Then blnPrimeiroLivroSaldoNaoNulo = True
+            If intIdUltimoDiaSubseq > intIdUltimoDiaLancFeito Then blnAposUltimoLancamento = True
 
             ' A zero balance also clears the whole row, including column 2, so zero balances are
             ' stored as empty rather than as 0.
-            If decSaldoFinal = 0 Or blnPrimeiroLivroSaldoNaoNulo = True Then
+            If decSaldoFinal = 0 Or blnAposUltimoLancamento = True Then
                 ModuloLivro.dSetLivro.Tables.Item(0).Rows(intI).Item(2) = ""
                 ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(3) = System.DBNull.Value
                 ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(4) = System.DBNull.Value
@@ -143,10 +143,10 @@ Partial Public Class frmMainFlow
         ' Start from 0, so that any failure in the lookup below leaves a zero opening balance
         ' instead of a value left over from an earlier call.
         ModuloLivro.decSaldoAnterior = Nothing
-        Dim intAnoUltimoLivro As Integer
+        Dim intIdUltimoDiaLancFeito As Integer
         Dim intAnoSaldoAnterior As Integer
         Dim blnTemSaldoAnterior As Boolean
-        Dim intQtdeLivros As Integer
+        Dim intQtdeES As Integer
 
         Try
             ' The year is read from characters 6 to 9 of the version string. A shorter or
@@ -169,11 +169,10 @@ Partial Public Class frmMainFlow
         End If
         If ModuloLivro.dSetES.Tables.Count > 0 Then
             If ModuloLivro.dSetES.Tables.Item(0).Rows.Count > 0 Then
-                intQtdeLivros = ModuloLivro.dSetES.Tables.Item(0).Rows.Count
-                ' Despite the variable name, the count is of movement rows. Column 1 of the last
-                ' one is what gets passed on.
-                intAnoUltimoLivro = CInt(ModuloLivro.dSetES.Tables.Item(0).Rows(intQtdeLivros - 1).Item(1))
-                UpdateSaldos_Em_dSetSaldo(intAnoUltimoLivro)
+                intQtdeES = ModuloLivro.dSetES.Tables.Item(0).Rows.Count
+                ' Column 1 of the last movement row is what gets passed on.
+                intIdUltimoDiaLancFeito = CInt(ModuloLivro.dSetES.Tables.Item(0).Rows(intQtdeES - 1).Item(1))
+                UpdateSaldos_Em_dSetSaldo(intIdUltimoDiaLancFeito)
             Else
                 ' No movements at all: every stored balance is set to null.
                 UpdateSaldosNull_dSetSaldo()
@@ -336,11 +335,11 @@ Partial Public Class frmMainFlow
 
         Dim intQtdeLivros As Integer
         Dim dteSaldoAno As DateTime
-        Dim intDiaAnterior As Integer
+        Dim intLivro As Integer
         Dim intI As Integer
         intQtdeLivros = ModuloLivro.dSetLivro.Tables(0).Rows.Count
         For intI = 0 To intQtdeLivros - 1
-            intDiaAnterior = CInt(ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(0))
+            intLivro = CInt(ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(0))
             ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(2) = String.Empty
             ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(3) = System.DBNull.Value
             ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(4) = System.DBNull.Value
@@ -440,11 +439,11 @@ Partial Public Class frmMainFlow
     Private Function RecalcularUltimoAno_ESNull(ByVal ultimoAno As Integer) As Boolean
         Dim intQtdeLivros As Integer
         Dim dteSaldoAno As DateTime
-        Dim intDiaAnterior As Integer
+        Dim intLivro As Integer
         Dim intI As Integer
         intQtdeLivros = ModuloLivro.dSetLivro.Tables(0).Rows.Count
         For intI = 0 To intQtdeLivros - 1
-            intDiaAnterior = CInt(ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(0))
+            intLivro = CInt(ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(0))
             ModuloLivro.dSetLivro.Tables(0).Rows.Item(intI).Item(2) = String.Empty
             ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(3) = System.DBNull.Value
             ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(4) = System.DBNull.Value
@@ -475,7 +474,7 @@ Partial Public Class frmMainFlow
         Dim decExclusaoTotal As Decimal
         Dim dteSaldoAno As DateTime
         Dim intQtdeES As Integer
-        Dim blnPrimeiroLivroSaldoNaoNulo As Boolean
+        Dim blnAposUltimoLancamento As Boolean
 
 
         PreencherDSetLivro()
@@ -530,9 +529,9 @@ Partial Public Class frmMainFlow
             intIdUltimoDiaSubseq = CInt(ModuloLivro.dSetLivro.Tables.Item(0).Rows(intI).Item(0))
 
             ' Livros posteriores ao ultimo dia com lançamento ficam sem saldos
-            If intIdUltimoDiaSubseq > intIdUltimoDiaLancFeito Then blnPrimeiroLivroSaldoNaoNulo = True
+            If intIdUltimoDiaSubseq > intIdUltimoDiaLancFeito Then blnAposUltimoLancamento = True
 
-            If decSaldoFinal = 0 Or blnPrimeiroLivroSaldoNaoNulo = True Then
+            If decSaldoFinal = 0 Or blnAposUltimoLancamento = True Then
                 ModuloLivro.dSetLivro.Tables.Item(0).Rows(intI).Item(2) = String.Empty
                 ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(3) = System.DBNull.Value
                 ModuloLivro.dSetLivro.Tables(0).Rows(intI).Item(4) = System.DBNull.Value

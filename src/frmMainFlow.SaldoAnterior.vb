@@ -35,29 +35,29 @@ Partial Public Class frmMainFlow
                 If dSetSaldo.Tables(0).Rows.Count > 0 Then                                        'Preenche a tabela 
                     ' "Saldo" is five characters, so characters 5 to 8 hold the year, for example
                     ' "Saldo2016" gives 2016. A shorter or non-numeric name throws here.
-                    Dim ix As Integer = Convert.ToInt32(nomeTableS.Substring(5, 4))
-                    Dim i1, i2 As Integer
+                    Dim anoTabela As Integer = Convert.ToInt32(nomeTableS.Substring(5, 4))
+                    Dim colunaSaldo, colunaDia As Integer
                     ' A table of the requested year keeps its balance in column 2 and its day in
                     ' column 1. Other years use columns 4 and 3.
-                    If ix = yyyy Then
-                        i1 = 2
-                        i2 = 1
+                    If anoTabela = yyyy Then
+                        colunaSaldo = 2
+                        colunaDia = 1
                     Else
-                        i1 = 4
-                        i2 = 3
+                        colunaSaldo = 4
+                        colunaDia = 3
                     End If
                     ' A null balance does not end the search; the loop moves on to the next table.
-                    If Not System.DBNull.Value.Equals(dSetSaldo.Tables(0).Rows(0)(i1)) Then
-                        If dSetSaldo.Tables(0).Rows(0)(i1) Is Nothing Then
+                    If Not System.DBNull.Value.Equals(dSetSaldo.Tables(0).Rows(0)(colunaSaldo)) Then
+                        If dSetSaldo.Tables(0).Rows(0)(colunaSaldo) Is Nothing Then
                         Else
                             Try
-                                If dSetSaldo.Tables(0).Rows(0)(i1) Is DBNull.Value Then
+                                If dSetSaldo.Tables(0).Rows(0)(colunaSaldo) Is DBNull.Value Then
                                     saldoFound = 1
                                 Else
-                                    Dim valorD As Decimal = Convert.ToDecimal(dSetSaldo.Tables(0).Rows(0)(i1))
+                                    Dim valorD As Decimal = Convert.ToDecimal(dSetSaldo.Tables(0).Rows(0)(colunaSaldo))
                                     saldoFound = valorD
                                 End If
-                                diaFound = Convert.ToString(dSetSaldo.Tables(0).Rows(0)(i2))
+                                diaFound = Convert.ToString(dSetSaldo.Tables(0).Rows(0)(colunaDia))
                             Catch ex As Exception
                                 MsgBox("Erro inesperado. Caso continue, use o menu Cópia de Segurança/Restaurar Banco de Dados para recuperar sua base de dados.", MsgBoxStyle.Information, "Erro...")
                                 Return False
@@ -69,7 +69,7 @@ Partial Public Class frmMainFlow
                     End If
                 End If
             End If
-            ' From the second pass on, the name is the table of one year earlier each pass, so ix
+            ' From the second pass on, the name is the table of one year earlier each pass, so anoTabela
             ' differs from yyyy and columns 4 and 3 are read.
             nomeTableS = "Saldo" & Convert.ToString(yyyy - (intQtdTables - i))   'Ano abaixo...
         Next

@@ -129,14 +129,14 @@ Partial Public Class frmMainFlow
         Dim dia As DateTime
         Dim parametros As Array
         parametros = GetDiaMovimentoInicialFinal()
-        Dim ano As Integer
+        Dim diaFinal As Integer
         Dim mes As Integer
-        Dim dia1 As Integer
-        ano = Convert.ToInt32(parametros.GetValue(3))
+        Dim anoFinal As Integer
+        diaFinal = Convert.ToInt32(parametros.GetValue(3))
         mes = Convert.ToInt32(parametros.GetValue(4))
-        dia1 = Convert.ToInt32(parametros.GetValue(5))
+        anoFinal = Convert.ToInt32(parametros.GetValue(5))
         Dim strData As String
-        strData = ano & "/" & mes & "/" & dia1
+        strData = diaFinal & "/" & mes & "/" & anoFinal
         Dim dataSelecionada As DateTime
         Dim i As Integer
         Dim w As Integer
@@ -205,12 +205,12 @@ Partial Public Class frmMainFlow
                 Try
                     saldoAnterior = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(5))
 
-                    Dim temp1, temp2 As Decimal
-                    temp1 = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(3))
-                    temp2 = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(4))
+                    Dim valorEntrada, valorSaida As Decimal
+                    valorEntrada = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(3))
+                    valorSaida = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(4))
                     'bateu as entradas e saídas da tabela Principal. Colocar zero nelas no Painel
 
-                    diferenca = CType(temp1 - temp2, Decimal)
+                    diferenca = CType(valorEntrada - valorSaida, Decimal)
                     saldo = saldoAnterior - diferenca
                     dSetLivro.Tables(0).Rows(intMaxPainel)(3) = DBNull.Value
                     dSetLivro.Tables(0).Rows(intMaxPainel)(4) = DBNull.Value
@@ -675,7 +675,7 @@ Partial Public Class frmMainFlow
         Dim i As Integer
         Dim qtde As Integer
         Dim dSetLivroTemp As New DataSet
-        Dim rows As Integer
+        Dim idSaldo As Integer
 
         ' This holds the first, oldest entry for the fallback names below, and it throws if
         ' arrLivroVersao is empty.
@@ -718,9 +718,9 @@ Partial Public Class frmMainFlow
                 If dSetLivroTemp.Tables(0).Rows.Count > 0 Then
                     ' This returns the highest IdSaldo of the first year found with entries, not
                     ' the year number. It returns -1 when no year has entries or the query fails.
-                    rows = Convert.ToInt32(dSetLivroTemp.Tables(0).Rows(0)(0))
-                    If rows >= 0 Then
-                        Return rows
+                    idSaldo = Convert.ToInt32(dSetLivroTemp.Tables(0).Rows(0)(0))
+                    If idSaldo >= 0 Then
+                        Return idSaldo
                     End If
                 Else
                     Continue For

@@ -1,11 +1,11 @@
 Imports System
 Imports Microsoft.VisualBasic
 Public Class frmRede_client
-    Private Sub frmRede_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmRede_client_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose()
     End Sub
 
-    Private Sub frmRede_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmRede_client_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Shows the address currently held.
         txtEndServer.Text = strEnderecoServer
     End Sub
