@@ -1003,12 +1003,12 @@ Module ModuloLivro
             dteFinalLivro = Convert.ToDateTime(dSetSumES.Tables(0).Rows(rowCounter - 1).Item(1))
 
             Dim diaInicial, diaFinal, mesInicial, mesFinal, anoInicial, anoFinal As Integer
-            diaInicial = Convert.ToInt32(dteInicialLivro.Day)
-            mesInicial = Convert.ToInt32(dteInicialLivro.Month)
-            anoInicial = Convert.ToInt32(dteInicialLivro.Year)
-            diaFinal = Convert.ToInt32(dteFinalLivro.Day)
-            mesFinal = Convert.ToInt32(dteFinalLivro.Month)
-            anoFinal = Convert.ToInt32(dteFinalLivro.Year)
+            diaInicial = dteInicialLivro.Day
+            mesInicial = dteInicialLivro.Month
+            anoInicial = dteInicialLivro.Year
+            diaFinal = dteFinalLivro.Day
+            mesFinal = dteFinalLivro.Month
+            anoFinal = dteFinalLivro.Year
 
             arrDiaMov.SetValue(diaInicial, 0)   'dia
             arrDiaMov.SetValue(mesInicial, 1)  'mes

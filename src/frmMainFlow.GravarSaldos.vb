@@ -137,7 +137,7 @@ Partial Public Class frmMainFlow
 
         Dim intAnoLimite As Int32 = intAnoLivro + 1
 
-        Dim intAnoCurrent As Integer = Convert.ToInt32(Now.Year)
+        Dim intAnoCurrent As Integer = Now.Year
 
         ' o ano seguinte só pode ser incluído se não for maior que o ano corrente
         If intAnoLimite > intAnoCurrent Then

@@ -84,7 +84,7 @@ Partial Public Class frmMainFlow
             pnlBtn.Left = Convert.ToInt32(tabES.Width / 3)
 
             'Histórico do Livro
-            pnlHistoricoLivro.Width = Convert.ToInt32(tabES.Width)
+            pnlHistoricoLivro.Width = tabES.Width
             txtHistoricoLivro.Width = Convert.ToInt32(pnlHistoricoLivro.Width * 0.7) - txtHistoricoLivro.Left
 
         End If
@@ -631,7 +631,7 @@ Partial Public Class frmMainFlow
                 ' again.
                 cliqueGridLivro = False
                 btnAtualizarLC.Enabled = True
-                dGridLivro.Rows(Convert.ToInt32(indexGridLivro)).Selected = True
+                dGridLivro.Rows(indexGridLivro).Selected = True
                 Exit Sub
             End If
         End If

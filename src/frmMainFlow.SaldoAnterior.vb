@@ -54,8 +54,7 @@ Partial Public Class frmMainFlow
                                 If dSetSaldo.Tables(0).Rows(0)(colunaSaldo) Is DBNull.Value Then
                                     saldoFound = 1
                                 Else
-                                    Dim valorD As Decimal = Convert.ToDecimal(dSetSaldo.Tables(0).Rows(0)(colunaSaldo))
-                                    saldoFound = valorD
+                                    saldoFound = Convert.ToDecimal(dSetSaldo.Tables(0).Rows(0)(colunaSaldo))
                                 End If
                                 diaFound = Convert.ToString(dSetSaldo.Tables(0).Rows(0)(colunaDia))
                             Catch ex As Exception
@@ -521,7 +520,7 @@ Partial Public Class frmMainFlow
         Return True
     End Function
     Private Sub UpdateSaldoAnteriorOLD(ByVal DiaS As Date, ByVal SaldoS As Decimal)
-        Dim ano As Integer = Convert.ToInt32(DiaS.Year)
+        Dim ano As Integer = DiaS.Year
         ' The three parameters are added below in the same order as their placeholders, which
         ' OleDb needs because it binds by position. Every row dated in that year gets the new day
         ' and balance.

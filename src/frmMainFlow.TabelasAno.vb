@@ -101,11 +101,11 @@ Partial Public Class frmMainFlow
             ' Falls back to the date in column 1 of the first dSetLivro row. This fails if
             ' dSetLivro has no rows.
             dia = CDate(dSetLivro.Tables(0).Rows(0).Item(1))
-            mesUM = CInt(dia.Month)
-            anoUM = CInt(dia.Year)
+            mesUM = dia.Month
+            anoUM = dia.Year
         End If
-        mesSelecionado = CInt(mesUM)
-        anoSelecionado = CInt(anoUM)
+        mesSelecionado = mesUM
+        anoSelecionado = anoUM
         MostrarMesGridLivro(mesSelecionado, anoSelecionado)
     End Sub
 
@@ -166,7 +166,7 @@ Partial Public Class frmMainFlow
     Private Sub InsertSaldo_tableSaldo(ByVal diaI As Date, ByVal SaldoI As Decimal)
         'deleta o registro de saldo do ano, se existir, antes de inserir um novo
         Dim ano As Integer
-        ano = CInt(diaI.Year)
+        ano = diaI.Year
         DeleteSaldoAnterior(ano)
 
         Dim strComando As String

@@ -210,7 +210,7 @@ Partial Public Class frmMainFlow
                     valorSaida = Convert.ToDecimal(dSetLivro.Tables(0).Rows(intMaxPainel)(4))
                     'bateu as entradas e saídas da tabela Principal. Colocar zero nelas no Painel
 
-                    diferenca = CType(valorEntrada - valorSaida, Decimal)
+                    diferenca = valorEntrada - valorSaida
                     saldo = saldoAnterior - diferenca
                     dSetLivro.Tables(0).Rows(intMaxPainel)(3) = DBNull.Value
                     dSetLivro.Tables(0).Rows(intMaxPainel)(4) = DBNull.Value

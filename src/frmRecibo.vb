@@ -57,11 +57,10 @@ Public Class frmRecibo
     ''' resets the date and totals.
     ''' </summary>
     Private Sub frmRecibo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim retVal As Boolean = Preencher_dSetReciboES()
-        If Not retVal Then
+        If Not Preencher_dSetReciboES() Then
             Exit Sub
         End If
-        lblMesAno.Text = arrNomeMes(mesSelecionado - 1).ToString + "/" + CStr(anoSelecionado)
+        lblMesAno.Text = arrNomeMes(mesSelecionado - 1) + "/" + CStr(anoSelecionado)
         rdEntrada.Checked = True
         rchRecibo.Visible = False
         dGridRecibo.Visible = True
@@ -538,8 +537,8 @@ Public Class frmRecibo
 
         arrRecibo(0) = i
 
-        Dim mesNum As Integer = Convert.ToInt32(data.Month)
-        Dim mesNome As String = Convert.ToString(arrNomeMes(mesNum - 1))
+        Dim mesNum As Integer = data.Month
+        Dim mesNome As String = arrNomeMes(mesNum - 1)
         Dim dia As String = Format(data.Day, "0#")
         Dim ano As String = Format(data.Year, "####")
         arrRecibo(1) = Trim(txtLocal.Text) + ", " + dia + " de " + mesNome + " de " + ano
@@ -584,8 +583,8 @@ Public Class frmRecibo
 
             arrRecibo(0) = i
 
-            Dim mesNum As Integer = Convert.ToInt32(data.Month)
-            Dim mesNome As String = Convert.ToString(arrNomeMes(mesNum - 1))
+            Dim mesNum As Integer = data.Month
+            Dim mesNome As String = arrNomeMes(mesNum - 1)
             Dim dia As String = Format(data.Day, "0#")
             Dim ano As String = Format(data.Year, "####")
             arrRecibo(1) = Trim(txtLocal.Text) + ", " + dia + " de " + mesNome + " de " + ano
@@ -621,8 +620,8 @@ Public Class frmRecibo
 
             arrRecibo(0) = i
 
-            Dim mesNum As Integer = Convert.ToInt32(data.Month)
-            Dim mesNome As String = Convert.ToString(arrNomeMes(mesNum - 1))
+            Dim mesNum As Integer = data.Month
+            Dim mesNome As String = arrNomeMes(mesNum - 1)
             Dim dia As String = Format(data.Day, "0#")
             Dim ano As String = Format(data.Year, "####")
             arrRecibo(1) = Trim(txtLocal.Text) + ", " + dia + " de " + mesNome + " de " + ano
@@ -1324,9 +1323,9 @@ Public Class frmRecibo
             GridRecibo_to_dSetRelatorio()
         End If
 
-        Dim mesNum As Integer = Convert.ToInt32(data.Month)
+        Dim mesNum As Integer = data.Month
         ' arrNomeMes is zero-based and months are 1 to 12, so month 3 uses index 2.
-        Dim mesNome As String = Convert.ToString(arrNomeMes(mesNum - 1))
+        Dim mesNome As String = arrNomeMes(mesNum - 1)
         ' "0#" pads the day to two digits, so day 5 gives "05". The line reads "<local>, 05 de
         ' <month name> de <year>".
         Dim dia As String = Format(data.Day, "0#")
