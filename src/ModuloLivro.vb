@@ -894,7 +894,7 @@ Module ModuloLivro
     End Function
 
     Sub EnterKey(ByRef intTecla As Short)
-        If intTecla = 13 Then
+        If intTecla = Keys.Enter Then
             'Digitando Enter, emula TAB pois desabilitamos
             SendKeys.Send("{TAB}")
         Else
@@ -2006,10 +2006,10 @@ Module ModuloLivro
             livroRF.Rows.Add(row1)
             dSetConfig.Tables(0).Rows(0).Item(0) = strEnderecoServer
             dSetConfig.Tables(0).Rows(0).Item(1) = "Normal"
-            dSetConfig.Tables(0).Rows(0).Item(2) = 0
-            dSetConfig.Tables(0).Rows(0).Item(3) = 0
-            dSetConfig.Tables(0).Rows(0).Item(4) = 1020
-            dSetConfig.Tables(0).Rows(0).Item(5) = 730
+            dSetConfig.Tables(0).Rows(0).Item(2) = xOrigemOriginal
+            dSetConfig.Tables(0).Rows(0).Item(3) = yOrigemOriginal
+            dSetConfig.Tables(0).Rows(0).Item(4) = wSizeOriginal
+            dSetConfig.Tables(0).Rows(0).Item(5) = hSizeOriginal
             dSetConfig.Tables(0).Rows(0).Item(6) = "Fiscal"
             dSetConfig.Tables(0).Rows(0).Item(7) = 6
             dSetConfig.Tables(0).Rows(0).Item(8) = 80
@@ -2543,10 +2543,10 @@ Module ModuloLivro
         'Desc: valores padroes do arquivo config
         strEnderecoServer = "Endereco do Servidor/Banco de dados"
         strMinMax = "Normal"
-        wSize = 1020
-        hSize = 730
-        xOrigem = 0
-        yOrigem = 0
+        wSize = wSizeOriginal
+        hSize = hSizeOriginal
+        xOrigem = xOrigemOriginal
+        yOrigem = yOrigemOriginal
         prnPrinter = "Fiscal"
         prnFonte = 6
         prnLarguraPapel = 80

@@ -184,14 +184,14 @@ Partial Public Class frmMainFlow
 
             ' Top-row digit key codes. When the whole text is selected, it is cleared so the typed
             ' digit starts a new amount instead of extending the old one.
-            Case 48 To 57
+            Case Keys.D0 To Keys.D9
 
                 If DirectCast(sender, TextBox).SelectionLength = DirectCast(sender, TextBox).TextLength Then
                     DirectCast(sender, TextBox).Text = ""
                 End If
 
             ' Numeric keypad digit key codes, handled the same way as the top-row digits.
-            Case 96 To 105
+            Case Keys.NumPad0 To Keys.NumPad9
 
                 If DirectCast(sender, TextBox).SelectionLength = DirectCast(sender, TextBox).TextLength Then
                     DirectCast(sender, TextBox).Text = ""
