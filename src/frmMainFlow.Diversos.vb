@@ -6,7 +6,6 @@ Partial Public Class frmMainFlow
     Inherits System.Windows.Forms.Form
 
     Private Sub TotalizarES_OLD()
-        'MAINOVERHAUL
         Dim contLinhas As Integer
         Dim entradas As Decimal
         Dim saidas As Decimal

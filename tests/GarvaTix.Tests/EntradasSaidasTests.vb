@@ -1,6 +1,6 @@
 Imports System.Text
 
-''' <summary>Issue 3: entradas e saídas do dia, editadas na tela e gravadas com Atualizar LivroCaixa.</summary>
+''' <summary>Entradas e saídas do dia, editadas na tela e gravadas com Atualizar LivroCaixa.</summary>
 Public Class EntradasSaidasTests
     Implements IDisposable
 

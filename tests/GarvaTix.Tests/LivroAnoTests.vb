@@ -1,4 +1,4 @@
-''' <summary>Issue 4: Refazer Saldos, Limpar o Livro, Incluir Ano Fiscal e cmbAno.</summary>
+''' <summary>Refazer Saldos, Limpar o Livro, Incluir Ano Fiscal e cmbAno.</summary>
 Public Class LivroAnoTests
     Implements IDisposable
 

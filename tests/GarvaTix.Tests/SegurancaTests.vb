@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Issue 7: senha de acesso, menus do serial, copia e restauracao do banco.</summary>
+''' <summary>Senha de acesso, menus do serial, copia e restauracao do banco.</summary>
 Public Class SegurancaTests
     Implements IDisposable
 
